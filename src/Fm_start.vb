@@ -46,7 +46,7 @@ Public Class Fm_start
 
         '得到最新版本
         Dim a_str As String = "kssq"
-        Dim ss = "http://203.0.113.10:8011/softupdate/sfvsion.htm"
+        Dim ss = My.Settings.UpServer & "sfvsion.htm"
         Dim s_sfv = a_str & "\s{1}.{2,}"       '匹配页面中需要的内容
         Dim s_g = "[<].{2,}"       '过滤页面中需要的内容
         Dim newsfvsion As String
@@ -86,7 +86,7 @@ Public Class Fm_start
     Public Sub S_regSoft()
         Dim userid As String = fm_zhregs.T_rg1.Text
         Dim a_str As String = "kssq"
-        Dim ss = "http://203.0.113.10:8011/softupdate/regblack.htm"
+        Dim ss = My.Settings.UpServer & "regblack.htm"
         Dim s_v As String = "software\microsoft\windows\CurrentVersion\" & a_str & "\version"
         Dim s_lmv As String = "hkey_local_machine\software\microsoft\windows\CurrentVersion\" & a_str & "\version"
         Dim rgstr As String = ""
