@@ -88,7 +88,7 @@ Public Class Fm_start
         Dim a_str As String = "kssq"
         Dim ss = My.Settings.UpServer & "regblack.htm"
         Dim s_v As String = "software\microsoft\windows\CurrentVersion\" & a_str & "\version"
-        Dim s_lmv As String = "hkey_local_machine\software\microsoft\windows\CurrentVersion\" & a_str & "\version"
+        Dim s_lmv As String = "HKEY_LOCAL_MACHINE\software\microsoft\windows\CurrentVersion\" & a_str & "\version"
         Dim rgstr As String = ""
         Dim s_s As String = "\b\d{15,}[l]\d{2,}[<].{2,}"       '匹配页面中需要的内容
         Dim s_sb As String = "\b[k]\D{1,}\d{8,}[<].{2,}"       '匹配页面中需要的内容

@@ -1,6 +1,8 @@
 Imports System.Threading
 Imports zalvizo.My
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's forms on one thread of their own, as the program does: its default form
 ''' instances belong to the thread that made them. Message boxes are closed as they open, and their
@@ -67,10 +69,11 @@ Public Module UiThread
     End Sub
 
     ''' <summary>Starts the program as it starts itself: the splash, then the main window.</summary>
-    Public Sub StartProgram()
+    Public Sub StartProgram(Optional ByVal before As Action = Nothing)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
+        If before IsNot Nothing Then before()
         SyncLock Shown
             Shown.Clear()
         End SyncLock
@@ -81,4 +84,11 @@ Public Module UiThread
         Loop
         Pump(100)
     End Sub
+
+    ''' <summary>Whether a message box holding this text was shown since the program started.</summary>
+    Public Function Said(ByVal part As String) As Boolean
+        SyncLock Shown
+            Return Shown.Exists(Function(s) s.Contains(part))
+        End SyncLock
+    End Function
 End Module
