@@ -2,7 +2,7 @@ Option Compare Text
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
-    Private KFunc As KFUN
+    Private KFunc As New KFUN
 
     Private Sub S_TJ_tsuNum()
         Me.Dgw_v.RowCount = 0
@@ -230,7 +230,7 @@ Partial Public Class Fm_data
             End If
         Next
         '*************************************
-        Dim KCz(17) As System.Windows.Forms.DataGridViewTextBoxColumn
+        Dim KCz(18) As System.Windows.Forms.DataGridViewTextBoxColumn
         Dim KCs(16) As String
         For i = 0 To KCz.Length - 1
             KCz(i) = New System.Windows.Forms.DataGridViewTextBoxColumn

@@ -563,6 +563,211 @@ Partial Public Class Fm_data '双色球数据管理
 
     End Sub
 
+    '蓝球预测项: 杀蓝码, 杀三蓝 的验算
+    Private Sub S_YC_Nblue()
+
+        Dgw_v.RowCount = 0
+        Dgw_v.ColumnCount = 0
+
+        Dim a, c, y, x, bcs As Integer
+        Dim bjs As Integer = 0
+        Dim cnt_lr As Integer = 0
+        Dim i As Integer = 0
+        Dim full As Integer = 0
+        Dim lh_cnt As Integer = 0
+        Dim hzcol(5) As DataGridViewTextBoxColumn
+        Dim str_q, str_b, str_lst, str_lstb As String
+        Dim u(1), d(1), x2(1), y2(1), z2(1) As Integer
+
+        For x = Dgw_d.RowCount - 1 To 0 Step -1
+            ' As in S_YC_N1a5: the row after the last drawn one, so the pending draw is checked
+            ' too.
+            If Dgw_d.Rows(x).Cells(1).Value.ToString <> Nothing AndAlso x + 1 <= Dgw_d.RowCount - 1 Then
+                full = x + 1
+                Exit For
+            End If
+        Next
+
+        For x = 0 To hzcol.Length - 1
+            hzcol(x) = New DataGridViewTextBoxColumn
+            Dgw_v.Columns.Add(hzcol(x))
+        Next
+        Dgw_v.Columns(0).Width = 60
+        Dgw_v.Columns(1).Width = 60
+        Dgw_v.Columns(2).Width = 150
+        Dgw_v.Columns(0).DefaultCellStyle.BackColor = Color.PaleTurquoise
+        Dgw_v.Columns(1).DefaultCellStyle.BackColor = Color.Pink
+        Dgw_v.Columns(1).DefaultCellStyle.ForeColor = Color.Blue
+        Dgw_v.Columns(1).DividerWidth = 1
+        Dgw_v.Columns(0).HeaderText = "期号"
+        Dgw_v.Columns(1).HeaderText = "开奖蓝球"
+
+        Dim tmp() As String = New String() {"杀蓝码", "杀三蓝"}
+
+        For x = 2 To Dgw_v.ColumnCount - 2 Step 2
+            Dgw_v.Columns(x).HeaderText = tmp(x / 2 - 1)
+        Next
+
+        For x = 2 To Dgw_v.ColumnCount - 2 Step 2
+            Dgw_v.Columns(x + 1).DividerWidth = 1
+            Dgw_v.Columns(x + 1).Width = 45
+            Dgw_v.Columns(x + 1).HeaderText = "验"
+            Dgw_v.Columns(x).DefaultCellStyle.ForeColor = Color.Blue
+            Dgw_v.Columns(x).DefaultCellStyle.BackColor = Color.LightBlue
+            Dgw_v.Columns(x + 1).DefaultCellStyle.ForeColor = Color.Red
+        Next
+        str_q = ""
+        str_b = ""
+        ' The previous draw used for the first row, which has no row above it.
+        str_lst = "01 02 03 04 05 06"
+        str_lstb = "01"
+
+        For x = 0 To Dgw_v.ColumnCount - 1
+            Dgw_v.Columns(x).SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+
+        Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+
+        For x = 0 To Dgw_d.RowCount - 1
+            If Dgw_d.Rows(x).Cells(1).Value.ToString <> Nothing Then bjs += 1
+        Next
+        ' With no choice, 50 draws are checked. "全部" checks every filled row.
+        If Cmb_d_q.Text = Nothing Or Cmb_d_q.Text = "-----" Then
+            cnt_lr = 50
+        ElseIf Cmb_d_q.Text = "全部" Then
+            cnt_lr = bjs
+        Else
+            cnt_lr = Val(Cmb_d_q.Text)
+        End If
+
+        Bar.Value = 0
+        Bar.Visible = True
+        Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
+
+        For x = 0 To full
+            lh_cnt += 1
+            i += 1
+            str_q = ""
+            str_b = ""
+            If i > bjs - cnt_lr Then
+                ' Both rules read only the draw before row x: its reds and its blue.
+                If x > 0 Then
+                    str_lst = Dgw_d.Rows(x - 1).Cells(1).Value.ToString
+                    str_lstb = Dgw_d.Rows(x - 1).Cells(2).Value.ToString
+                End If
+                Dim str_hzjs(3) As String
+                Dim idx As Integer
+
+                str_q = Dgw_d.Rows(x).Cells(0).Value.ToString
+                str_b = Dgw_d.Rows(x).Cells(2).Value.ToString
+                str_hzjs(0) = F_JH_killb(str_lstb)  '杀蓝码
+                str_hzjs(2) = F_JH_k3blue(str_lst, str_lstb)  '杀三蓝
+
+                ' "×" means the drawn blue is among the killed ones, so the rule failed.
+                For a = 0 To str_hzjs.Length - 2 Step 2
+                    y = 0
+                    If KFun.F_TSameSSQ(str_b, str_hzjs(a)) > 0 Then y = 1
+                    If y > 0 Then
+                        str_hzjs(a + 1) = "×"
+                    Else
+                        str_hzjs(a + 1) = "√"
+                    End If
+                Next
+
+                Dgw_v.Rows.Add(str_q, str_b)
+
+                For a = 1 To str_hzjs.Length - 1 Step 2
+                    idx = (a + 1) / 2 - 1
+                    If str_hzjs(a) = "×" Then
+                        If y2(idx) >= u(idx) Then u(idx) = y2(idx)
+                        y2(idx) = 0
+                        x2(idx) += 1
+                    Else
+                        If x2(idx) >= d(idx) Then d(idx) = x2(idx)
+                        x2(idx) = 0
+                        y2(idx) += 1
+                    End If
+                Next
+
+                ' The pending row gets its kills with "?" as its checks.
+                If Dgw_d.Rows(x).Cells(1).Value.ToString <> Nothing Then
+                    c += 1
+                    For a = 2 To Dgw_v.ColumnCount - 1
+                        Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a).Value = str_hzjs(a - 2)
+                    Next
+                Else
+                    For a = 2 To Dgw_v.ColumnCount - 2 Step 2
+                        Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a).Value = str_hzjs(a - 2)
+                        Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(a + 1).Value = "?"
+                    Next
+                End If
+            End If
+
+            If lh_cnt Mod 100 = 0 Then
+                bcs += 1
+                Bar.Value = bcs
+            End If
+
+        Next
+
+        Bar.Value = 0
+        Bar.Visible = False
+
+        For x = 0 To Dgw_v.ColumnCount - 1
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Style.BackColor = Color.PaleGreen
+        Next
+
+        ' The last row is the pending draw, so it is left out of the "√" counts.
+        For y = 0 To Dgw_v.RowCount - 2
+            For x = 3 To Dgw_v.ColumnCount - 1 Step 2
+                If Dgw_v.Rows(y).Cells(x).Value = "×" Then
+                    Dgw_v.Rows(y).Cells(x).Style.ForeColor = Color.Black
+                    Dgw_v.Rows(y).Cells(x).Style.BackColor = Color.LightGray
+                ElseIf Dgw_v.Rows(y).Cells(x).Value = "√" Then
+                    z2((x - 1) / 2 - 1) += 1 '正确期数累加
+                End If
+            Next
+        Next
+
+        Dgw_v.Rows.Add("统计期数", c)
+
+        For x = 2 To Dgw_v.ColumnCount - 2 Step 2
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Style.ForeColor = Color.Black
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x + 1).Style.ForeColor = Color.Blue
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = tmp(x / 2 - 1)
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x + 1).Value = "验"  '验证行
+        Next
+
+        For x = 0 To Dgw_v.ColumnCount - 1
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Style.BackColor = Color.Gainsboro
+        Next
+        Dgw_v.Rows.Add("当前:", "正确期数")
+        For x = 3 To Dgw_v.ColumnCount - 1 Step 2
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = z2((x - 1) / 2 - 1)
+        Next
+        Dgw_v.Rows.Add("", "当前胜率")
+        For x = 3 To Dgw_v.ColumnCount - 1 Step 2
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = Format(z2((x - 1) / 2 - 1) / c * 100, "0").PadLeft(2) & "%"
+        Next
+        Dgw_v.Rows.Add()
+        Dgw_v.Rows.Add("", "最大连错")
+        For x = 3 To Dgw_v.ColumnCount - 1 Step 2
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = d((x - 1) / 2 - 1).ToString.PadLeft(3)
+        Next
+        Dgw_v.Rows.Add("", "最大连对")
+        For x = 3 To Dgw_v.ColumnCount - 1 Step 2
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = u((x - 1) / 2 - 1).ToString.PadLeft(3)
+        Next
+
+        For y = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 5 Step -1
+            For x = 0 To Dgw_v.ColumnCount - 1
+                Dgw_v.Rows(y).Cells(x).Style.BackColor = Color.Khaki
+            Next
+        Next
+        If Dgw_v.ColumnCount > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
+
+    End Sub
+
 #End Region
 
 End Class

@@ -355,4 +355,129 @@ lx:
         If j2 > 1 Then zz += 1
         Return zz
     End Function
+    '默认出号 遗漏: 返回两个标记, (0) 出号, (1) 遗漏; 1 为该项出错
+    Private Function F_DefaultCuHao(ByVal S_f As Integer, ByVal S_e As Integer, ByVal S_l As Integer, ByVal strw0 As String, ByVal strw1 As String, ByVal strw2 As String, ByVal strw3 As String) As Integer()
+        Dim zz(1) As Integer
+        Dim j2, i, w, n1, n3 As Integer
+        Dim bools1(33), bools3(33) As Integer
+        Dim Str1 As String
+        j2 = 0 : n1 = 0 : n3 = 0
+        '出号: 标注前一期(重号)与前三期(出号)的号码
+        For i = 1 To strw1.Length Step 3
+            bools1(Val(Mid(strw1, i, 2))) = 1
+        Next
+        Dim strw() As String = {strw1, strw2, strw3}
+        For w = 0 To strw.Length - 1
+            For i = 1 To strw(w).Length Step 3
+                bools3(Val(Mid(strw(w), i, 2))) = 1
+            Next
+        Next
+        For i = 1 To strw0.Length Step 3
+            If bools1(Val(Mid(strw0, i, 2))) = 1 Then n1 += 1
+            If bools3(Val(Mid(strw0, i, 2))) = 1 Then n3 += 1
+        Next
+        ' 重号 above 2, or none or more than 4 of the six among the numbers of the last three
+        ' draws, is an error. For example "01 02 03 04 05 06" after "01 02 03 10 11 12" has 3
+        ' 重号.
+        If n1 > 2 Then j2 += 1
+        If n3 = 0 Or n3 > 4 Then j2 += 1
+        If j2 > 0 Then zz(0) = 1
+        '遗漏: 冷号 = 前10期内未开出的号码; 本期(S_l), 前一期(S_f), 前二期(S_e) 的冷号个数
+        Dim Rw() As Integer = {S_l, S_f, S_e}
+        Dim Lh(2) As Integer
+        For w = 0 To Rw.Length - 1
+            Dim boolsY(33) As Integer
+            ' The ten rows above the draw, as far as row 0. A row with no row above it has
+            ' six 冷号.
+            For i = Rw(w) - 1 To Rw(w) - 10 Step -1
+                If i < 0 Then Exit For
+                Str1 = Dgw_d.Rows(i).Cells(1).Value.ToString
+                For j = 1 To Str1.Length Step 3
+                    boolsY(Val(Mid(Str1, j, 2))) = 1
+                Next
+            Next
+            If w = 0 Then
+                Str1 = strw0
+            Else
+                Str1 = Dgw_d.Rows(Rw(w)).Cells(1).Value.ToString
+            End If
+            For j = 1 To Str1.Length Step 3
+                If boolsY(Val(Mid(Str1, j, 2))) = 0 Then Lh(w) += 1
+            Next
+        Next
+        ' More than 2 冷号, or the same 冷号 count three draws running, is an error.
+        If Lh(0) > 2 Or (Lh(0) = Lh(1) And Lh(0) = Lh(2)) Then zz(1) = 1
+        Return zz
+    End Function
+    '默认出尾
+    Private Function F_DefaultCuWei(ByVal strw0 As String, ByVal strw1 As String)
+        Dim zz, i, t_numer As Integer
+        Dim w0(9), w1(9) As Integer
+        zz = 0 : t_numer = 0
+        ' Positions 2, 5, 8 ... are the units digits (尾).
+        For i = 2 To strw1.Length Step 3
+            w1(Val(Mid(strw1, i, 1))) = 1
+        Next
+        For i = 2 To strw0.Length Step 3
+            w0(Val(Mid(strw0, i, 1))) = 1
+        Next
+        ' Counts the different 尾 of this draw also seen in the previous one. None, or more than
+        ' 4, is an error.
+        For i = 0 To 9
+            If w0(i) = 1 And w1(i) = 1 Then t_numer += 1
+        Next
+        If t_numer = 0 Or t_numer > 4 Then zz += 1
+        Return zz
+    End Function
+    '默认定位
+    Private Function F_DefaultDingW(ByVal strw0 As String, ByVal strw1 As String, ByVal strw2 As String, ByVal strw3 As String)
+        Dim zz, i, t_numer, n, a, b, c As Integer
+        zz = 0 : t_numer = 0
+        ' Slot by slot, the number is 定位 when it lies within the smallest and the largest
+        ' number of that slot in the last three draws (both included). An empty draw gives 0.
+        For i = 1 To 16 Step 3
+            n = Val(Mid(strw0, i, 2))
+            a = Val(Mid(strw1, i, 2)) : b = Val(Mid(strw2, i, 2)) : c = Val(Mid(strw3, i, 2))
+            If n >= Math.Min(a, Math.Min(b, c)) And n <= Math.Max(a, Math.Max(b, c)) Then t_numer += 1
+        Next
+        ' No slot, or all six slots, within the range is an error.
+        If t_numer = 0 Or t_numer = 6 Then zz += 1
+        Return zz
+    End Function
+    '默认定尾
+    Private Function F_DefaultDingWei(ByVal strw0 As String, ByVal strw1 As String, ByVal strw2 As String, ByVal strw3 As String)
+        Dim zz, i, t_numer As Integer
+        Dim s As String
+        zz = 0 : t_numer = 0
+        ' Slot by slot, the 尾 is 定尾 when the same slot of one of the last three draws has it.
+        For i = 2 To 17 Step 3
+            s = Mid(strw0, i, 1)
+            If s = Mid(strw1, i, 1) Or s = Mid(strw2, i, 1) Or s = Mid(strw3, i, 1) Then t_numer += 1
+        Next
+        ' None, or more than 3, is an error.
+        If t_numer = 0 Or t_numer > 3 Then zz += 1
+        Return zz
+    End Function
+    '默认匹配
+    Private Function F_DefaultPipei(ByVal S_l As Integer, ByVal strw0 As String, ByVal strw1 As String)
+        Dim zz, i, m0, m1 As Integer
+        Dim Str1, Str2 As String
+        zz = 0 : m0 = 0 : m1 = 0
+        ' 匹配 is by slot, as in 特殊个数重出: the number in slot k against slot k of the previous
+        ' draw.
+        For i = 1 To strw0.Length Step 3
+            If Mid(strw0, i, 2) = Mid(strw1, i, 2) Then m0 += 1
+        Next
+        ' The same count one draw earlier (rows S_l - 1 and S_l - 2).
+        If S_l > 1 Then
+            Str1 = Dgw_d.Rows(S_l - 1).Cells(1).Value.ToString
+            Str2 = Dgw_d.Rows(S_l - 2).Cells(1).Value.ToString
+            For i = 1 To Str1.Length Step 3
+                If Mid(Str1, i, 2) = Mid(Str2, i, 2) Then m1 += 1
+            Next
+        End If
+        ' More than one 匹配, or 匹配 again after a draw that had the same count, is an error.
+        If m0 > 1 Or (m0 > 0 And m0 = m1) Then zz += 1
+        Return zz
+    End Function
 End Class

@@ -3,6 +3,101 @@ Option Compare Text
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
+    '默认余数
+    Private Function F_DefaultYuShu(ByVal strw0 As String, ByVal strw1 As String)
+        Dim zz, j2, i As Integer
+        Dim y0(2), y1(2) As Integer
+        Dim s0, s1 As String
+        zz = 0 : j2 = 0 : s0 = "" : s1 = ""
+        ' Counts the six numbers by remainder mod 3, as "012" counts: "01 02 03 04 05 06" gives
+        ' "222".
+        For i = 1 To strw0.Length Step 3
+            y0(Val(Mid(strw0, i, 2)) Mod 3) += 1
+        Next
+        For i = 1 To strw1.Length Step 3
+            y1(Val(Mid(strw1, i, 2)) Mod 3) += 1
+        Next
+        For i = 0 To 2
+            s0 = s0 & y0(i).ToString : s1 = s1 & y1(i).ToString
+        Next
+        If y0(0) = 0 Or y0(1) = 0 Or y0(2) = 0 Then j2 += 1
+        If y0(0) > 3 Or y0(1) > 3 Or y0(2) > 3 Then j2 += 1
+        If s0 = s1 Then j2 += 1
+        ' An error needs two of: a remainder missing, a remainder more than 3 times, the same
+        ' counts as the previous draw.
+        If j2 > 1 Then zz += 1
+        Return zz
+    End Function
+    '默认位加
+    Private Function F_DefaultHeW(ByVal strw0 As String, ByVal strw1 As String, ByVal strw2 As String)
+        Dim zz, j2, i, w As Integer
+        Dim strw() As String = {strw0, strw1, strw2}
+        Dim h1(2), h2(2), h3(2) As Integer
+        zz = 0 : j2 = 0
+        For w = 0 To strw.Length - 1
+            ' 开奖合: the six 尾 added, mod 10.
+            For i = 2 To strw(w).Length Step 3
+                h1(w) += Val(Mid(strw(w), i, 1))
+            Next
+            h1(w) = h1(w) Mod 10
+            ' 首尾合: 尾 of the first and the sixth number added, mod 10.
+            h2(w) = (Val(Mid(strw(w), 2, 1)) + Val(Mid(strw(w), 17, 1))) Mod 10
+            ' 3/4位合: the third and the fourth number added, mod 10.
+            h3(w) = (Val(Mid(strw(w), 7, 2)) + Val(Mid(strw(w), 10, 2))) Mod 10
+        Next
+        ' Each sum that repeats the previous draw's or the one before is a fault; two faults are
+        ' an error.
+        If h1(0) = h1(1) Or h1(0) = h1(2) Then j2 += 1
+        If h2(0) = h2(1) Or h2(0) = h2(2) Then j2 += 1
+        If h3(0) = h3(1) Or h3(0) = h3(2) Then j2 += 1
+        If j2 > 1 Then zz += 1
+        Return zz
+    End Function
+    '默认位减
+    Private Function F_DefaultCa(ByVal strw0 As String, ByVal strw1 As String)
+        Dim zz, j2, w As Integer
+        Dim strw() As String = {strw0, strw1}
+        Dim c1(1), c2(1), c3(1) As Integer
+        zz = 0 : j2 = 0
+        For w = 0 To strw.Length - 1
+            ' 3/4位差: the fourth number less the third.
+            c1(w) = Val(Mid(strw(w), 10, 2)) - Val(Mid(strw(w), 7, 2))
+            ' 跨度: the sixth number less the first.
+            c2(w) = Val(Mid(strw(w), 16, 2)) - Val(Mid(strw(w), 1, 2))
+            ' 1/6尾差: 尾 of the sixth less 尾 of the first, as a distance.
+            c3(w) = Math.Abs(Val(Mid(strw(w), 17, 1)) - Val(Mid(strw(w), 2, 1)))
+        Next
+        ' Each difference equal to the previous draw's is a fault; two faults are an error.
+        If c1(0) = c1(1) Then j2 += 1
+        If c2(0) = c2(1) Then j2 += 1
+        If c3(0) = c3(1) Then j2 += 1
+        If j2 > 1 Then zz += 1
+        Return zz
+    End Function
+    '默认形态
+    Private Function F_DefaultXingTai(ByVal strw0 As String, ByVal strw1 As String)
+        Dim zz, j2, i, w As Integer
+        Dim strw() As String = {strw0, strw1}
+        Dim jo(1), dx(1) As String
+        zz = 0 : j2 = 0
+        For w = 0 To strw.Length - 1
+            jo(w) = "" : dx(w) = ""
+            ' Slot by slot: 奇偶 (1 odd, 0 even) and 大小 (1 above 16, 0 up to 16).
+            For i = 1 To strw(w).Length Step 3
+                jo(w) = jo(w) & (Val(Mid(strw(w), i, 2)) Mod 2).ToString
+                If Val(Mid(strw(w), i, 2)) > 16 Then
+                    dx(w) = dx(w) & "1"
+                Else
+                    dx(w) = dx(w) & "0"
+                End If
+            Next
+        Next
+        ' Repeating the previous draw's 奇偶形态 or 大小形态 is an error.
+        If jo(0) = jo(1) Then j2 += 1
+        If dx(0) = dx(1) Then j2 += 1
+        If j2 > 0 Then zz += 1
+        Return zz
+    End Function
     Private Function F_DefaultQuJian(ByVal strw0 As String)
         Dim intI, intQS As Integer
         Dim n As Integer

@@ -3,7 +3,7 @@ Imports System.Math
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
-    Private KFunInst As KFUN
+    Private KFunInst As New KFUN
 
     '+++++++++++++媒体预测+++++++++++++++++++++++++++++
     Private Sub S_YC_media_red()

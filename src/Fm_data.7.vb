@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
-    Private KFunObj As KFUN
+    Private KFunObj As New KFUN
 
     '红球综合遗漏 
     Private Sub S_zs_CWH() '遗漏位置
@@ -206,6 +206,27 @@ Partial Public Class Fm_data
         Next
         If (Dgw_v.ColumnCount) > 0 Then Dgw_v.CurrentCell = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(0)
     End Sub
+    ' 某期之前的冷、温、热号 (各为升序的号码串): 热号 = 前 1-3 期开出, 温号 = 前 4-6 期开出而前 3 期未出,
+    ' 冷号 = 前 6 期均未开出。返回 {冷号, 温号, 热号}
+    Private Function F_CWH(ByVal qh As String) As String()
+        Dim jg() As String = {"", "", ""}
+        Dim cwh(33) As Integer '0 冷 1 温 2 热
+        Dim i, n, j As Integer
+        For i = 0 To Dgw_d.RowCount - 1
+            If Dgw_d.Rows(i).Cells(0).Value.ToString = qh Then Exit For
+        Next
+        For n = 1 To 6
+            If i - n < 0 Then Exit For
+            Dim hm As String = Dgw_d.Rows(i - n).Cells(1).Value.ToString
+            For j = 1 To hm.Length Step 3
+                If cwh(Val(Mid(hm, j, 2))) = 0 Then cwh(Val(Mid(hm, j, 2))) = IIf(n <= 3, 2, 1)
+            Next
+        Next
+        For j = 1 To 33
+            jg(cwh(j)) = Trim(jg(cwh(j)) & " " & j.ToString("00"))
+        Next
+        Return jg
+    End Function
     '------------------------------------------------------------------------------------------------------
     '红球综合遗漏（连号）
     Private Sub S_zs_linkseat()

@@ -10,7 +10,7 @@ Partial Public Class Fm_data
     Friend WithEvents TVW As System.Windows.Forms.TreeView
     Friend WithEvents Dgw_d As System.Windows.Forms.DataGridView
 
-    Dim KFun As KFUN
+    Dim KFun As New KFUN
     ' 合数含-- 开奖结果数列新增一列
     Private Sub S_addcolumn_zs(ByVal colu As Integer)
         ' VB array bounds make this colu + 1 columns; columns 0 and 1 are styled below, so colu
@@ -115,6 +115,25 @@ Partial Public Class Fm_data
         Next
         Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
     End Sub
+    ' 窗体载入: 开奖数据与主窗体同源, 建立目录, 显示红球开奖
+    Private Sub Fm_data_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dgw_d.DataSource = Fm_start.TbBindingSource
+        S_AddTVWiteam()
+        TVW.SelectedNode = TVW.Nodes(0).Nodes(0).Nodes(0)
+    End Sub
+    ' 更改统计期数: 重新打开当前项
+    Private Sub Cmb_d_q_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmb_d_q.SelectedIndexChanged
+        S_changcQ(Nodestr)
+    End Sub
+    ' 设置 dataGridView 最后一行: 列 c_s 至 c_e (0 为至最后一列) 着色; 有数据时依次填入 C_data(0), C_data(1) ...
+    Private Sub S_setDgwData(ByVal Dgw As DataGridView, ByVal c_s As Integer, ByVal c_e As Integer, ByVal b_Color As Color, ByVal f_Color As Color, ByVal C_data() As Integer)
+        If c_e = 0 Then c_e = Dgw.ColumnCount - 1
+        For i As Integer = c_s To c_e
+            If C_data IsNot Nothing Then Dgw.Rows(Dgw.RowCount - 1).Cells(i).Value = C_data(i - c_s)
+            Dgw.Rows(Dgw.RowCount - 1).Cells(i).Style.BackColor = b_Color
+            Dgw.Rows(Dgw.RowCount - 1).Cells(i).Style.ForeColor = f_Color
+        Next
+    End Sub
     '+++++++++++++++++++tvw-treeview++++++++++++++++++++
     Dim Nodestr As String
     ' 建立目录
@@ -188,7 +207,7 @@ Partial Public Class Fm_data
         End If
 
     End Sub
-    Private Sub TVW_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub TVW_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TVW.AfterSelect
         Dim TWi As Integer
         Dim Twstr(10 - 1) As String
         Twstr(0) = "走势" : Twstr(1) = "统计" : Twstr(2) = "预测" : Twstr(3) = "红球走势图" : Twstr(4) = "红球统计表" : Twstr(5) = "蓝球走势图" : Twstr(6) = "蓝球统计表" : Twstr(7) = "红球预测" : Twstr(8) = "蓝球预测" : Twstr(9) = "----------"

@@ -27,6 +27,7 @@ Partial Class Fm_main
         Me.Tsb_save = New System.Windows.Forms.ToolStripButton()
         Me.Tsb_reg = New System.Windows.Forms.ToolStripButton()
         Me.Tsb_about = New System.Windows.Forms.ToolStripButton()
+        Me.Tsb_data = New System.Windows.Forms.ToolStripButton()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.lb_wning = New System.Windows.Forms.ToolStripStatusLabel()
         Me.Bar1 = New System.Windows.Forms.ToolStripProgressBar()
@@ -55,7 +56,7 @@ Partial Class Fm_main
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tsb_imp, Me.Tsb_add, Me.Tsb_save, Me.Tsb_reg, Me.Tsb_about})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Tsb_imp, Me.Tsb_add, Me.Tsb_save, Me.Tsb_reg, Me.Tsb_about, Me.Tsb_data})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(560, 25)
@@ -90,6 +91,12 @@ Partial Class Fm_main
         Me.Tsb_about.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.Tsb_about.Name = "Tsb_about"
         Me.Tsb_about.Text = "关于"
+        '
+        'Tsb_data
+        '
+        Me.Tsb_data.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.Tsb_data.Name = "Tsb_data"
+        Me.Tsb_data.Text = "数据分析"
         '
         'StatusStrip1
         '
@@ -247,6 +254,7 @@ Partial Class Fm_main
     Friend WithEvents Tsb_save As System.Windows.Forms.ToolStripButton
     Friend WithEvents Tsb_reg As System.Windows.Forms.ToolStripButton
     Friend WithEvents Tsb_about As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Tsb_data As System.Windows.Forms.ToolStripButton
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents lb_wning As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents Bar1 As System.Windows.Forms.ToolStripProgressBar

@@ -111,4 +111,98 @@ Public Class Fm_main
     Private Sub Tsb_about_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tsb_about.Click
         Fm_about.Show()
     End Sub
+
+    Private Sub Tsb_data_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tsb_data.Click
+        Fm_data.Show()
+    End Sub
+
+#Region "数据分析"
+    '注册版标记: 0 为未注册 (本版始终为 0), 非 0 时数据分析多出自定号组等项
+    Public Mprg As Integer = 0
+    '媒体预测: C_Med_Y 为 Cmb_q 上一期, C_Med_T 为 Cmb_q 当期; 每项为 "名称 十二个红球两位数连写三个蓝球两位数"
+    Public C_Med_Y As New Collection
+    Public C_Med_T As New Collection
+    Private KFunM As New KFUN
+
+    ' 33 个红球每行 6 个排成表 (行 1 "01 02 03 04 05 06", 列 1 "01 07 13 19 25 31"), 各行, 元素 0 不用
+    Public Function F_RowsT() As String()
+        Return F_TableT(F_GridT(False), True)
+    End Function
+    ' 同上表的各列
+    Public Function F_CouT() As String()
+        Return F_TableT(F_GridT(False), False)
+    End Function
+    ' 33 个红球从同一表的左上角起顺时针螺旋排列, 各行
+    Public Function F_SpiralRowT() As String()
+        Return F_TableT(F_GridT(True), True)
+    End Function
+    ' 螺旋排列的各列
+    Public Function F_SpiralCouT() As String()
+        Return F_TableT(F_GridT(True), False)
+    End Function
+    ' 6 x 6 表 (下标 1-6), 按行依次或顺时针螺旋放入 1-33, 余位为 0
+    Private Function F_GridT(ByVal Spiral As Boolean) As Integer(,)
+        Dim g(6, 6) As Integer
+        Dim r As Integer = 1, c As Integer = 1, dr As Integer = 0, dc As Integer = 1, k As Integer
+        For n As Integer = 1 To 33
+            If Spiral Then
+                g(r, c) = n
+                '出界或已占则右转
+                If r + dr < 1 OrElse r + dr > 6 OrElse c + dc < 1 OrElse c + dc > 6 OrElse g(r + dr, c + dc) <> 0 Then
+                    k = dr : dr = dc : dc = -k
+                End If
+                r += dr : c += dc
+            Else
+                g((n - 1) \ 6 + 1, (n - 1) Mod 6 + 1) = n
+            End If
+        Next
+        Return g
+    End Function
+    ' 表的各行 (ByRow) 或各列, 号码升序, 两位数空格分隔
+    Private Function F_TableT(ByVal g(,) As Integer, ByVal ByRow As Boolean) As String()
+        Dim t() As String = {"", "", "", "", "", "", ""}
+        For i As Integer = 1 To 6
+            Dim b(33) As Integer
+            For j As Integer = 1 To 6
+                If ByRow Then b(g(i, j)) = 1 Else b(g(j, i)) = 1
+            Next
+            For n As Integer = 1 To 33
+                If b(n) = 1 Then t(i) = Trim(t(i) & " " & n.ToString("00"))
+            Next
+        Next
+        Return t
+    End Function
+
+    ' 一注红球的各种合 (和值的个位): 投注合, 大码合 (17-33), 小码合, 奇码合, 偶码合, 质码合, 合码合,
+    ' 大尾合 (尾 5-9), 小尾合, 奇尾合, 偶尾合, 合尾合, 质尾合, 跨度合, 间距合, 尾位积合; 空号码为 0
+    Public Function F_spec_allhe(ByVal hm As String, ByVal s_name As String) As Integer
+        Dim h As Integer = 0, n, w, mx, mn As Integer
+        If Trim(hm) = "" Then Return 0
+        If s_name = "间距合" Then Return KFunM.F_jianqu(hm, 1, 1) Mod 10
+        If s_name = "尾位积合" Then Return KFunM.F_WeiWeijihe(hm, 1, 1) Mod 10
+        mx = 0 : mn = 99
+        For i As Integer = 1 To hm.Length Step 3
+            n = Val(Mid(hm, i, 2)) : w = n Mod 10
+            If n > mx Then mx = n
+            If n < mn Then mn = n
+            Select Case s_name
+                Case "投注合" : h += n
+                Case "大码合" : If n > 16 Then h += n
+                Case "小码合" : If n <= 16 Then h += n
+                Case "奇码合" : If n Mod 2 = 1 Then h += n
+                Case "偶码合" : If n Mod 2 = 0 Then h += n
+                Case "质码合" : If KFunM.F_zh_int(n) = 1 Then h += n
+                Case "合码合" : If KFunM.F_zh_int(n) <> 1 Then h += n
+                Case "大尾合" : If w >= 5 Then h += w
+                Case "小尾合" : If w < 5 Then h += w
+                Case "奇尾合" : If w Mod 2 = 1 Then h += w
+                Case "偶尾合" : If w Mod 2 = 0 Then h += w
+                Case "合尾合" : If KFunM.F_zh_int(w) <> 1 Then h += w
+                Case "质尾合" : If KFunM.F_zh_int(w) = 1 Then h += w
+            End Select
+        Next
+        If s_name = "跨度合" Then h = mx - mn
+        Return h Mod 10
+    End Function
+#End Region
 End Class

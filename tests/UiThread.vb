@@ -77,9 +77,10 @@ Public Module UiThread
         SyncLock Shown
             Shown.Clear()
         End SyncLock
-        MyProject.Forms.Fm_start.Show()
+        Dim start = MyProject.Forms.Fm_start
+        start.Show()
         Dim till = DateTime.Now.AddSeconds(30)
-        Do Until MyProject.Forms.Fm_main.Visible OrElse DateTime.Now > till OrElse MyProject.Forms.Fm_start.IsDisposed
+        Do Until MyProject.Forms.Fm_main.Visible OrElse DateTime.Now > till OrElse start.IsDisposed
             Pump(50)
         Loop
         Pump(100)
