@@ -5,10 +5,10 @@ Partial Public Class Fm_data
 
     ''' <summary>
     ''' Marker written into a gap counter when its number or remainder is drawn in the current row.
-    ''' The pass that follows turns every counter equal to KM into 0 and adds one to all others, so
-    ''' any real count equal to KM is also read as a hit.
+    ''' The pass that follows turns every counter equal to KM into 0 and adds one to all others. KM
+    ''' is -1, which no count reaches, so only the drawn counter is read as a hit.
     ''' </summary>
-    Dim KM As Integer
+    Dim KM As Integer = -1
 
     Friend WithEvents Bar As System.Windows.Forms.ToolStripProgressBar
 

@@ -1,5 +1,7 @@
 Option Compare Text
 Imports System.IO
+Imports System.Net
+Imports System.Text.RegularExpressions
 
 Public Class Fm_main
     '投注结果表 (投注号码, 整数): TmpTB 为当前投注结果, TTB 为合并时的临时表
@@ -123,6 +125,39 @@ Public Class Fm_main
     Public C_Med_Y As New Collection
     Public C_Med_T As New Collection
     Private KFunM As New KFUN
+
+    ''' <summary>
+    ''' 从升级服务器的媒体预测页面 media.htm 读入媒体预测, 每行 "期号 媒体名称 十二红三蓝":
+    ''' Cmb_q 当期的入 C_Med_T, 其上一期 (开奖数据中的上一行) 的入 C_Med_Y; 窗体启动 (S_setQ) 及换期时读入
+    ''' </summary>
+    Private Sub S_getMedia() Handles Cmb_q.TextChanged
+        Dim tb As DataTable = Fm_start.ZalvizoDataSet.tb
+        Dim q_y As String = ""
+        Dim s_m As String = "\b\d{7}\s{1}\S{1,}\s{1}\d{30}[<].{2,}"       '匹配页面中需要的内容
+        Dim s_g = "[<].{2,}"       '过滤页面中需要的内容
+        Dim req As HttpWebResponse = Nothing
+        Dim sr As StreamReader = Nothing
+        C_Med_Y.Clear() : C_Med_T.Clear()
+        For i = 1 To tb.Rows.Count - 1
+            If tb.Rows(i).Item(0).ToString = Cmb_q.Text Then q_y = tb.Rows(i - 1).Item(0).ToString
+        Next
+        Try
+            req = DirectCast(DirectCast(WebRequest.Create(My.Settings.UpServer & "media.htm"), HttpWebRequest).GetResponse(), HttpWebResponse)
+            sr = New StreamReader(req.GetResponseStream())
+            While sr.Peek >= 0
+                Dim re As Match = Regex.Match(Trim(sr.ReadLine), s_m)
+                If re.Success Then
+                    Dim s_v As String = Regex.Replace(re.Value, s_g, "")
+                    If Mid(s_v, 1, 7) = Cmb_q.Text Then C_Med_T.Add(Mid(s_v, 9))
+                    If Mid(s_v, 1, 7) = q_y Then C_Med_Y.Add(Mid(s_v, 9))
+                End If
+            End While
+        Catch ex As Exception
+
+        End Try
+        If sr IsNot Nothing Then sr.Close()
+        If req IsNot Nothing Then req.Close()
+    End Sub
 
     ' 33 个红球每行 6 个排成表 (行 1 "01 02 03 04 05 06", 列 1 "01 07 13 19 25 31"), 各行, 元素 0 不用
     Public Function F_RowsT() As String()

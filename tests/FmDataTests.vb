@@ -170,8 +170,6 @@ Public Class FmDataTests
                          MyProject.Forms.Fm_main.Mprg = 0
                          Assert.Equal(122, leaves.Count)
                          Assert.Empty(failed)
-                         ' the media views refuse without eight media predictions
-                         Assert.Contains(UiThread.Shown, Function(s) s.Contains("媒体预测数据未到"))
                      End Sub)
     End Sub
 

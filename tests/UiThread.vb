@@ -80,7 +80,7 @@ Public Module UiThread
         Dim start = MyProject.Forms.Fm_start
         start.Show()
         Dim till = DateTime.Now.AddSeconds(30)
-        Do Until MyProject.Forms.Fm_main.Visible OrElse DateTime.Now > till OrElse start.IsDisposed
+        Do Until (MyProject.Forms.Fm_main.Visible AndAlso MyProject.Forms.Fm_main.Dgw_d.RowCount > 0) OrElse DateTime.Now > till OrElse start.IsDisposed
             Pump(50)
         Loop
         Pump(100)
