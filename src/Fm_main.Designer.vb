@@ -186,6 +186,7 @@ Partial Class Fm_main
         'Dgw_d
         '
         Me.Dgw_d.AllowUserToAddRows = False
+        Me.Dgw_d.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.Dgw_d.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Dgw_d.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Dgw_d.Name = "Dgw_d"

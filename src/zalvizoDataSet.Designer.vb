@@ -27,9 +27,9 @@ Partial Public Class zalvizoDataSet
 
         Public Sub New()
             MyBase.New("tb")
-            Me.Columns.Add("qihao", GetType(String))
-            Me.Columns.Add("red", GetType(String))
-            Me.Columns.Add("blue", GetType(String))
+            Me.Columns.Add("期号", GetType(String))
+            Me.Columns.Add("红球", GetType(String))
+            Me.Columns.Add("蓝球", GetType(String))
         End Sub
     End Class
 End Class
