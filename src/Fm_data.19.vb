@@ -66,8 +66,8 @@ Partial Public Class Fm_data
                         KM = Int(Mid(bAH_s, WS, 2))
                         TJ_FP(0) = TJ_FP(0) + KM
                         If J < 4 Then TJ_FP(2) = TJ_FP(2) + KM
-                        If J > 3 Then TJ_FP(3) = TJ_FP(3) + KM
-                        If J > 1 And J < 6 Then TJ_FP(4) = TJ_FP(4) + KM
+                        If J > 3 Then TJ_FP(4) = TJ_FP(4) + KM
+                        If J > 1 And J < 6 Then TJ_FP(3) = TJ_FP(3) + KM
                         If J = 1 Or J = 6 Then TJ_FP(1) = TJ_FP(1) + KM
                     Next
 
@@ -81,7 +81,7 @@ Partial Public Class Fm_data
                 End If
 
                 ' Example draw 01 05 12 20 28 33 gives: all six 99→9, first+sixth 34→4, first
-                ' three 18→8, positions 4-6 81→1, positions 2-5 65→5.
+                ' three 18→8, positions 2-5 65→5, positions 4-6 81→1.
                 J = 0
                 For WS = 1 To AH_s.Length Step 3
                     J = J + 1
@@ -90,8 +90,8 @@ Partial Public Class Fm_data
                     ' These bucket rules must match the ones applied to the previous draw above,
                     ' or the match count compares unlike sums.
                     If J < 4 Then SA(2) = SA(2) + KM
-                    If J > 3 Then SA(3) = SA(3) + KM
-                    If J > 1 And J < 6 Then SA(4) = SA(4) + KM
+                    If J > 3 Then SA(4) = SA(4) + KM
+                    If J > 1 And J < 6 Then SA(3) = SA(3) + KM
                     If J = 1 Or J = 6 Then SA(1) = SA(1) + KM
                 Next
 

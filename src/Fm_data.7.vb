@@ -112,8 +112,8 @@ Partial Public Class Fm_data
             If num_g_tj > num_tj - num_cmb Then '起始期数50
                 nrow_cmb += 1
                 ' The row at num_start has no result to count, so it stays out of the tallies and
-                ' shows "?" in its count columns.
-                If i <> num_start Then
+                ' shows "?" in its count columns; rows before index 6 have no split to count.
+                If i <> num_start And i >= 6 Then
                     num_z(num_z_cwh(0)) += 1         '位置出现次数统计
                     num_h(num_z_cwh(1)) += 1
                     num_w(num_z_cwh(2)) += 1
@@ -169,9 +169,9 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = str_zs(i)
         Next
         Dim str_zs1(6) As String, str_zs2(6) As String, str_zs3(6) As String
-        ' This keeps the ratios from dividing by zero when no issue was shown. For example, 12
-        ' hits over 50 rows formats as "2】  12   24%".
-        If nrow_cmb = 0 Then nrow_cmb = 1
+        ' The ratios are of the counted issues: the split rows (nrow) less the undrawn one; at
+        ' least 1, so none divides by zero. For example, 12 hits over 50 formats as "2】  12   24%".
+        nrow_cmb = nrow - 1 : If nrow_cmb <= 0 Then nrow_cmb = 1
         For i = 0 To num_z.Length - 1
             str_zs1(i) = i.ToString & "】" & num_z(i).ToString.PadLeft(4) & Format(num_z(i) / nrow_cmb * 100, "0").PadLeft(5) & "%"
         Next

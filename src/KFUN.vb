@@ -50,15 +50,8 @@ Public Class KFUN
 
     ''' <summary>边距: 最小号到01的距离加最大号到33的距离, 即 32-跨度, 结果0-27 (n_k: 调用处只传2, 两边之和)</summary>
     Public Function F_bju(ByVal s As String, ByVal n_k As Integer) As Integer
-        Dim i, hm, h_max, h_min As Integer
-        h_max = 0 : h_min = 99
-        For i = 1 To Len(s) Step 3
-            hm = Val(Mid(s, i, 2))
-            If hm > h_max Then h_max = hm
-            If hm < h_min Then h_min = hm
-        Next
-        If h_max = 0 Then Return 0
-        Return (h_min - 1) + (33 - h_max)
+        If Trim(s) = "" Then Return 0
+        Return 32 - F_Kuadu(s, 1)
     End Function
 
     ''' <summary>区间分布: 三个区间 01-11、12-22、23-33 的号码个数, 如 "2-2-2"</summary>

@@ -172,8 +172,6 @@ Partial Public Class Fm_data
 
                 SrArr_G(14) = KF
 
-                FN(KF) = FN(KF) + 1
-
                 If KJHSDAKW = 1 Then
 
                     Dgw_v.Rows.Add(ST, HQ)
@@ -198,6 +196,7 @@ Partial Public Class Fm_data
 
                     If Dgw_d.Rows(N).Cells(1).Value.ToString <> vbNullString Then
                         NN = NN + 1
+                        FN(KF) = FN(KF) + 1
                         For I = 2 To Dgw_v.ColumnCount - 1
                             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = SrArr_G(I - 2)
                         Next
@@ -237,7 +236,8 @@ Partial Public Class Fm_data
 
                     If Dgw_d.Rows(N).Cells(1).Value.ToString <> vbNullString Then  '执行总数统计
                         NN = NN + 1
-                        For I = 2 To Dgw_v.ColumnCount - 2
+                        FN(KF) = FN(KF) + 1
+                        For I = 2 To Dgw_v.ColumnCount - 1
                             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(I).Value = SrArr_G(I - 2)
                         Next
                         If Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value = 0 Or Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Dgw_v.ColumnCount - 1).Value > 3 Then

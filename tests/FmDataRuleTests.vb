@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports zalvizo.My
 
 ''' <summary>
 ''' 默认过滤 (the default rules of Fm_data) and 蓝球预测项, on the sample draws of zalvizo.mdb
@@ -13,29 +12,6 @@ Public Class FmDataRuleTests
     Private Const R66 As String = "02 06 09 11 14 30"
     Private Const R65 As String = "05 12 14 20 23 30"
 
-    ''' <summary>Starts the program and opens the data window from the main window's tool button.</summary>
-    Private Shared Function OpenData() As zalvizo.Fm_data
-        UiThread.StartProgram()
-        MyProject.Forms.Fm_main.Tsb_data.PerformClick()
-        UiThread.Pump(100)
-        Return MyProject.Forms.Fm_data
-    End Function
-
-    ''' <summary>Selects the tree node with this text, as a user does.</summary>
-    Private Shared Sub SelectView(ByVal f As zalvizo.Fm_data, ByVal text As String)
-        Dim found As TreeNode = Nothing
-        Dim todo As New Stack(Of TreeNode)(f.TVW.Nodes.Cast(Of TreeNode))
-        Do While todo.Count > 0 AndAlso found Is Nothing
-            Dim n = todo.Pop()
-            If n.Text = text Then found = n
-            For Each c As TreeNode In n.Nodes
-                todo.Push(c)
-            Next
-        Loop
-        Assert.NotNull(found)
-        f.TVW.SelectedNode = found
-    End Sub
-
     Private Shared Function Rule(ByVal f As zalvizo.Fm_data, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return GetType(zalvizo.Fm_data).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
     End Function
@@ -43,9 +19,8 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub TheDefaultFilterViewShowsEachRuleOfTheLastFiftyDraws()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
-                         SelectView(f, "默认过滤")
-                         Dim v = f.Dgw_v
+                         Dim f = UiThread.OpenData()
+                         Dim v = UiThread.View(f, "默认过滤")
                          Assert.Equal("出尾", v.Columns(5).HeaderText)
                          Assert.Equal("总错项", v.Columns(18).HeaderText)
                          'rows 20 to 69, then the pending draw
@@ -67,7 +42,7 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub ChuHaoAndYiLouFlagRepeatsAndColdNumbers()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          '2024069: 1 重号, 3 of the last three draws' numbers; 冷号 1, 1, 0
                          Assert.Equal({0, 0}, CType(Rule(f, "F_DefaultCuHao", 67, 66, 68, R68, R67, R66, R65), Integer()))
                          'the same draw twice: 6 重号
@@ -82,7 +57,7 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub TheWeiRulesCountSharedUnitsDigits()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          '出尾: 尾 0 and 9 shared; none shared
                          Assert.Equal(0, Rule(f, "F_DefaultCuWei", R69, R68))
                          Assert.Equal(1, Rule(f, "F_DefaultCuWei", "01 02 11 12 21 22", "03 04 13 14 23 24"))
@@ -95,7 +70,7 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub TheSlotRulesCompareSlotBySlot()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          '定位: 04, 05, 19, 20 within their slot's range of the three draws before
                          Assert.Equal(0, Rule(f, "F_DefaultDingW", R69, R68, R67, R66))
                          'all six in range
@@ -110,7 +85,7 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub YuShuAndXingTaiFlagLopsidedOrRepeatedShapes()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          '余数 222 as before: one fault only; 5-1-0: a missing and a crowded remainder
                          Assert.Equal(0, Rule(f, "F_DefaultYuShu", R69, R68))
                          Assert.Equal(1, Rule(f, "F_DefaultYuShu", "01 03 06 09 12 15", R68))
@@ -123,7 +98,7 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub WeiJiaAndWeiJianFlagTwoRepeatedValues()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          '位加 (开奖合, 首尾合, 3/4位合): 9, 7, 7 against 7, 0, 6 and 2, 9, 3
                          Assert.Equal(0, Rule(f, "F_DefaultHeW", R69, R68, R67))
                          '6, 2, 9 against 8, 2, 9: two repeats
@@ -137,9 +112,8 @@ Public Class FmDataRuleTests
     <Fact>
     Public Sub TheBluePredictionViewKillsBluesFromThePreviousOne()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
-                         SelectView(f, "蓝球预测项")
-                         Dim v = f.Dgw_v
+                         Dim f = UiThread.OpenData()
+                         Dim v = UiThread.View(f, "蓝球预测项")
                          Assert.Equal("杀蓝码", v.Columns(2).HeaderText)
                          '2024063 after blue 06: 06 and 11 killed, and 06 came
                          Assert.Equal("06", v.Rows(42).Cells(1).Value)

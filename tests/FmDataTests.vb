@@ -6,42 +6,10 @@ Imports zalvizo.My
 ''' pending): views opened through the tree as a user selects them, and the rules they use.
 ''' </summary>
 Public Class FmDataTests
-    ''' <summary>Starts the program and opens the analysis window from the main window's button.</summary>
-    Private Shared Function OpenData(Optional ByVal mprg As Integer = 0) As zalvizo.Fm_data
-        UiThread.StartProgram()
-        MyProject.Forms.Fm_main.Mprg = mprg
-        MyProject.Forms.Fm_main.Tsb_data.PerformClick()
-        UiThread.Pump(100)
-        Return MyProject.Forms.Fm_data
-    End Function
-
-    Private Shared Function FindNode(ByVal nodes As TreeNodeCollection, ByVal text As String) As TreeNode
-        For Each n As TreeNode In nodes
-            If n.Text = text Then Return n
-            Dim c = FindNode(n.Nodes, text)
-            If c IsNot Nothing Then Return c
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>Selects the tree entry as a user does, so TVW_AfterSelect opens its view.</summary>
-    Private Shared Function View(ByVal f As zalvizo.Fm_data, ByVal text As String) As DataGridView
-        f.TVW.SelectedNode = FindNode(f.TVW.Nodes, text)
-        Assert.Equal("当前:" & text, f.lb_wn_data.Text)
-        Return f.Dgw_v
-    End Function
-
-    Private Shared Function RowOf(ByVal g As DataGridView, ByVal period As String) As DataGridViewRow
-        For Each r As DataGridViewRow In g.Rows
-            If CStr(r.Cells(0).Value) = period Then Return r
-        Next
-        Return Nothing
-    End Function
-
     <Fact>
     Public Sub RedTrendViews()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          Assert.Equal(71, f.Dgw_d.RowCount)
                          ' 红球开奖 opens first: the last 50 draws, ● under each drawn number, counts below
                          Dim g = f.Dgw_v
@@ -56,19 +24,19 @@ Public Class FmDataTests
                          Assert.Equal("2024041", g.Rows(0).Cells(0).Value)
                          Assert.Equal(30, g.Rows(31).Cells(1).Value)
                          ' 冷热温号: 2024070 against 2024064-069: cold, warm, hot reds and how many it drew of each
-                         Dim r = RowOf(View(f, "冷热温号"), "2024070")
+                         Dim r = UiThread.RowOf(UiThread.OpenView(f, "冷热温号"), "2024070")
                          Assert.Equal("04 13 17 19 21 22 24 25 26 31", r.Cells(2).Value)
                          Assert.Equal("05 07 08 23 32 33", r.Cells(4).Value)
                          Assert.Equal("01 02 03 06 09 10 11 12 14 15 16 18 20 27 28 29 30", r.Cells(6).Value)
                          Assert.Equal(New Object() {2, 2, 2}, {r.Cells(3).Value, r.Cells(5).Value, r.Cells(7).Value})
-                         Assert.Equal("?", RowOf(g, "2024071").Cells(3).Value)
+                         Assert.Equal("?", UiThread.RowOf(g, "2024071").Cells(3).Value)
                      End Sub)
     End Sub
 
     <Fact>
     Public Sub BlueTrendViews()
         UiThread.Run(Sub()
-                         Dim g = View(OpenData(), "蓝球开奖")
+                         Dim g = UiThread.OpenView(UiThread.OpenData(), "蓝球开奖")
                          Assert.Equal("07", g.Rows(49).Cells(2).Value)
                          Assert.Equal("●", g.Rows(49).Cells(9).Value)
                          Assert.Equal(3, g.Rows(g.RowCount - 1).Cells(9).Value) '07 drawn 3 times in 50
@@ -78,13 +46,13 @@ Public Class FmDataTests
     <Fact>
     Public Sub RedStatistics()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
-                         Dim g = View(f, "红球次数")
+                         Dim f = UiThread.OpenData()
+                         Dim g = UiThread.OpenView(f, "红球次数")
                          Assert.Equal(New Object() {"01", " 11"}, {g.Rows(0).Cells(0).Value, g.Rows(0).Cells(1).Value})
                          Assert.Equal(New Object() {"33", " 24"}, {g.Rows(32).Cells(0).Value, g.Rows(32).Cells(1).Value})
                          ' 默认合 of 2024070 "04 05 18 19 20 33": 投注合 99 → 9, 大码合 90 → 0, 小码合 9
-                         g = View(f, "默认合")
-                         Dim r = RowOf(g, "2024070")
+                         g = UiThread.OpenView(f, "默认合")
+                         Dim r = UiThread.RowOf(g, "2024070")
                          Assert.Equal(New Object() {9, 0, 9}, {r.Cells(2).Value, r.Cells(3).Value, r.Cells(4).Value})
                      End Sub)
     End Sub
@@ -92,7 +60,7 @@ Public Class FmDataTests
     <Fact>
     Public Sub BlueStatistics()
         UiThread.Run(Sub()
-                         Dim g = View(OpenData(), "蓝球次数")
+                         Dim g = UiThread.OpenView(UiThread.OpenData(), "蓝球次数")
                          ' blue 07: 5 times in 70 draws, drawn last (gap 0), 5 of 71 rows → 7%
                          Assert.Equal("07", g.Rows(6).Cells(0).Value)
                          Assert.Equal(5, g.Rows(6).Cells(1).Value)
@@ -104,44 +72,44 @@ Public Class FmDataTests
     <Fact>
     Public Sub RedPredictions()
         UiThread.Run(Sub()
-                         Dim g = View(OpenData(), "红球1-5项")
+                         Dim g = UiThread.OpenView(UiThread.OpenData(), "红球1-5项")
                          ' the pending period is predicted and not checked; the checked ones are counted
-                         Dim r = RowOf(g, "2024071")
+                         Dim r = UiThread.RowOf(g, "2024071")
                          Assert.Equal("?", r.Cells(3).Value)
-                         Dim s = RowOf(g, "统计期数")
+                         Dim s = UiThread.RowOf(g, "统计期数")
                          Assert.Equal(r.Index, s.Cells(1).Value)
                          Dim ok = 0
                          For i = 0 To r.Index - 1
                              If CStr(g.Rows(i).Cells(3).Value) = "√" Then ok += 1
                          Next
-                         Assert.Equal(ok, RowOf(g, "当前:").Cells(3).Value)
+                         Assert.Equal(ok, UiThread.RowOf(g, "当前:").Cells(3).Value)
                      End Sub)
     End Sub
 
     <Fact>
     Public Sub BluePrediction()
         UiThread.Run(Sub()
-                         Dim g = View(OpenData(), "蓝球预测项")
-                         Assert.NotNull(RowOf(g, "2024071"))
-                         Assert.NotNull(RowOf(g, "2024070"))
+                         Dim g = UiThread.OpenView(UiThread.OpenData(), "蓝球预测项")
+                         Assert.NotNull(UiThread.RowOf(g, "2024071"))
+                         Assert.NotNull(UiThread.RowOf(g, "2024070"))
                      End Sub)
     End Sub
 
     <Fact>
     Public Sub ViewsOfARegisteredCopy()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          Dim hidden = {"自定号组", "红球分类容错", "热出预测验证"}
                          For Each t In hidden
-                             Assert.Null(FindNode(f.TVW.Nodes, t))
+                             Assert.Null(UiThread.FindNode(f.TVW.Nodes, t))
                          Next
-                         Assert.Equal(15, View(f, "出尾遗漏").ColumnCount)
+                         Assert.Equal(15, UiThread.OpenView(f, "出尾遗漏").ColumnCount)
                          Try
-                             f = OpenData(1)
+                             f = UiThread.OpenData(1)
                              For Each t In hidden
-                                 Assert.True(View(f, t).RowCount > 0, t)
+                                 Assert.True(UiThread.OpenView(f, t).RowCount > 0, t)
                              Next
-                             Assert.Equal(16, View(f, "出尾遗漏").ColumnCount)
+                             Assert.Equal(16, UiThread.OpenView(f, "出尾遗漏").ColumnCount)
                          Finally
                              MyProject.Forms.Fm_main.Mprg = 0
                          End Try
@@ -151,7 +119,7 @@ Public Class FmDataTests
     <Fact>
     Public Sub EveryEntryOpensItsView()
         UiThread.Run(Sub()
-                         Dim f = OpenData(1)
+                         Dim f = UiThread.OpenData(1)
                          Dim failed As New List(Of String)
                          Dim leaves As New List(Of TreeNode)
                          Dim stack As New Stack(Of TreeNode)(f.TVW.Nodes.Cast(Of TreeNode))
@@ -203,7 +171,7 @@ Public Class FmDataTests
     <Fact>
     Public Sub LastRowAndColdWarmHot()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          Dim setData = GetType(zalvizo.Fm_data).GetMethod("S_setDgwData", BindingFlags.NonPublic Or BindingFlags.Instance)
                          Dim g As New DataGridView With {.ColumnCount = 6, .AllowUserToAddRows = False}
                          g.Rows.Add() : g.Rows.Add()

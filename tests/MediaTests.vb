@@ -6,25 +6,6 @@ Imports zalvizo.My
 ''' "04 05 18 19 20 33" + "07"; 2024071 is pending.
 ''' </summary>
 Public Class MediaTests
-    Private Shared Function OpenData() As zalvizo.Fm_data
-        UiThread.StartProgram()
-        MyProject.Forms.Fm_main.Tsb_data.PerformClick()
-        UiThread.Pump(100)
-        Return MyProject.Forms.Fm_data
-    End Function
-
-    Private Shared Function Pick(ByVal f As zalvizo.Fm_data, ByVal text As String) As DataGridView
-        Dim todo As New Stack(Of TreeNode)(f.TVW.Nodes.Cast(Of TreeNode))
-        Do While todo.Count > 0
-            Dim n = todo.Pop()
-            If n.Text = text Then f.TVW.SelectedNode = n : Return f.Dgw_v
-            For Each c As TreeNode In n.Nodes
-                todo.Push(c)
-            Next
-        Loop
-        Throw New Exception(text)
-    End Function
-
     Private Shared Function Cells(ByVal r As DataGridViewRow, ByVal ParamArray cols() As Integer) As Object()
         Return cols.Select(Function(c) r.Cells(c).Value).ToArray()
     End Function
@@ -32,7 +13,7 @@ Public Class MediaTests
     <Fact>
     Public Sub RedHitsOfThePreviousDrawAndThePendingPredictions()
         UiThread.Run(Sub()
-                         Dim g = Pick(OpenData(), "媒体测红")
+                         Dim g = UiThread.View(UiThread.OpenData(), "媒体测红")
                          Assert.Equal(18, g.RowCount) '8 + 总结, 8 + 总结
                          ' 媒体一 02 04 07 11 15 18 20 23 26 29 31 33: hits 04 18 20 33
                          Assert.Equal(New Object() {"1. 媒体一", "02", "×", "04", "√", "33", "√", "4"}, Cells(g.Rows(0), 0, 1, 2, 3, 4, 23, 24, 25))
@@ -54,7 +35,7 @@ Public Class MediaTests
     <Fact>
     Public Sub BlueHitsOfThePreviousDrawAndThePendingPredictions()
         UiThread.Run(Sub()
-                         Dim g = Pick(OpenData(), "媒体测蓝")
+                         Dim g = UiThread.View(UiThread.OpenData(), "媒体测蓝")
                          Assert.Equal(18, g.RowCount)
                          ' 2024070 blue 07: 媒体一 01 07 12, 媒体三 07 09 16, 媒体六 07 10 15, 媒体八 01 07 12
                          Assert.Equal(New Object() {"1. 媒体一", "01", "×", "07", "√", "12", "×"}, Cells(g.Rows(0), 0, 1, 2, 3, 4, 5, 6))
@@ -71,21 +52,21 @@ Public Class MediaTests
     <Fact>
     Public Sub FewerThanEightPredictionsAreSaid()
         UiThread.Run(Sub()
-                         Dim f = OpenData()
+                         Dim f = UiThread.OpenData()
                          Dim main = MyProject.Forms.Fm_main
                          ' no lines for 2024049/2024050: the tree does not open the view
                          main.Cmb_q.Text = "2024050"
-                         Pick(f, "媒体测红")
+                         UiThread.View(f, "媒体测红")
                          Assert.True(UiThread.Said("上期媒体预测数据未到"))
                          Assert.NotEqual("当前:媒体测红", f.lb_wn_data.Text)
                          ' a new period 2024072: the predictions for 2024071 are checked against its empty draw, none for 2024072
                          main.Tsb_add.PerformClick()
                          main.Cmb_q.Text = "2024072"
-                         Dim g = Pick(f, "媒体测蓝")
+                         Dim g = UiThread.View(f, "媒体测蓝")
                          Assert.True(UiThread.Said("2024072期媒体预测数据未到"))
                          Assert.Equal(9, g.RowCount)
                          Assert.Equal(New Object() {"1. 媒体一", "02", "×"}, Cells(g.Rows(0), 0, 1, 2))
-                         g = Pick(f, "媒体测红")
+                         g = UiThread.View(f, "媒体测红")
                          Assert.Equal(9, g.RowCount)
                          Assert.Equal(New Object() {"8. 媒体八", "04", "×", "0"}, Cells(g.Rows(7), 0, 1, 2, 25))
                      End Sub)

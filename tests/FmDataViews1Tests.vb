@@ -1,0 +1,36 @@
+''' <summary>
+''' Views of Fm_data.vb and Fm_data.2-7.vb on the sample draws of zalvizo.mdb (2024001 to 2024070
+''' drawn, 2024071 pending), opened through the tree as a user selects them.
+''' </summary>
+Public Class FmDataViews1Tests
+    ''' <summary>The row under "开出统计" that holds count k of the cold (column 2), warm (4) and hot (6) lists.</summary>
+    Private Shared Function CountRow(ByVal g As DataGridView, ByVal k As Integer) As DataGridViewRow
+        For Each r As DataGridViewRow In g.Rows
+            If CStr(r.Cells(1).Value) = "开出统计" Then Return g.Rows(r.Index + 1 + k)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' 冷热温号: how many draws had k cold, warm and hot reds, as a share of the draws counted.
+    ''' Last 50: the pending 2024071 is shown but not counted, so the shares are of 50 draws.
+    ''' 全部: 2024001-006 have no six draws before them and no split, so they are not counted
+    ''' (64 draws); they used to add a false 0 to each list.
+    ''' </summary>
+    <Fact>
+    Public Sub ColdWarmHotShares()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Dim g = UiThread.View(f, "冷热温号")
+                         ' 18 of 50 drew one cold red, 19 of 50 two warm ones, 12 of 50 four hot ones
+                         Assert.Equal("1】  18   36%", CountRow(g, 1).Cells(2).Value)
+                         Assert.Equal("2】  19   38%", CountRow(g, 2).Cells(4).Value)
+                         Assert.Equal("4】  12   24%", CountRow(g, 4).Cells(6).Value)
+                         f.Cmb_d_q.SelectedItem = "全部"
+                         ' of 64: no cold red 3 (4.7%), no hot red 1 (1.6%), two warm 26 (40.6%)
+                         Assert.Equal("0】   3    5%", CountRow(g, 0).Cells(2).Value)
+                         Assert.Equal("0】   1    2%", CountRow(g, 0).Cells(6).Value)
+                         Assert.Equal("2】  26   41%", CountRow(g, 2).Cells(4).Value)
+                     End Sub)
+    End Sub
+End Class
