@@ -33,4 +33,20 @@ Public Class FmDataViews1Tests
                          Assert.Equal("2】  26   41%", CountRow(g, 2).Cells(4).Value)
                      End Sub)
     End Sub
+
+    ''' <summary>
+    ''' AC值 (a trend view counting gaps with the marker KM of Fm_data.2): only the drawn value is
+    ''' marked; every other counter goes on growing. 2024069 has AC 8, 2024070 AC 3.
+    ''' </summary>
+    <Fact>
+    Public Sub GapCountersMarkOnlyTheDrawnValue()
+        UiThread.Run(Sub()
+                         Dim g = UiThread.View(UiThread.OpenData(), "AC值")
+                         Dim r = UiThread.RowOf(g, "2024070")
+                         Assert.Equal(3, r.Cells(2).Value)
+                         Assert.Equal("●", r.Cells(3 + 3).Value)
+                         Assert.Equal(23, r.Cells(3 + 4).Value)
+                         Assert.Equal(14, UiThread.RowOf(g, "2024069").Cells(3 + 3).Value)
+                     End Sub)
+    End Sub
 End Class
