@@ -62,8 +62,7 @@ Partial Public Class Fm_data
         For w = 0 To strw.Length - 1
             ' 3/4位差: the fourth number less the third.
             c1(w) = Val(Mid(strw(w), 10, 2)) - Val(Mid(strw(w), 7, 2))
-            ' 跨度: the sixth number less the first.
-            c2(w) = Val(Mid(strw(w), 16, 2)) - Val(Mid(strw(w), 1, 2))
+            c2(w) = KFun.F_Kuadu(strw(w), 1) '跨度
             ' 1/6尾差: 尾 of the sixth less 尾 of the first, as a distance.
             c3(w) = Math.Abs(Val(Mid(strw(w), 17, 1)) - Val(Mid(strw(w), 2, 1)))
         Next
