@@ -59,7 +59,7 @@ Partial Class Fm_data
         Me.Dgw_v.Size = New System.Drawing.Size(730, 508)
         Me.Dgw_v.TabIndex = 2
         '
-        'Dgw_d: 开奖数据 (期号, 红球, 蓝球), 与 Fm_main.Dgw_d 同一数据源, 不显示
+        'Dgw_d: 开奖数据 (期号, 红球, 蓝球), 与 Fm_main.Dgw_d 同一数据表, 不共用当前行, 不显示
         '
         Me.Dgw_d.AllowUserToAddRows = False
         Me.Dgw_d.AllowUserToDeleteRows = False

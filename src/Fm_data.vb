@@ -115,9 +115,9 @@ Partial Public Class Fm_data
         Next
         Dgw_v.Sort(Dgw_v.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
     End Sub
-    ' 窗体载入: 开奖数据与主窗体同源, 建立目录, 显示红球开奖
+    ' 窗体载入: 开奖数据与主窗体同表 (当前行各自独立), 建立目录, 显示红球开奖
     Private Sub Fm_data_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dgw_d.DataSource = Fm_start.TbBindingSource
+        Dgw_d.DataSource = Fm_start.ZalvizoDataSet.tb
         S_AddTVWiteam()
         TVW.SelectedNode = TVW.Nodes(0).Nodes(0).Nodes(0)
     End Sub

@@ -34,6 +34,25 @@ Public Class FmDataTests
     End Sub
 
     <Fact>
+    Public Sub TheMainGridsCurrentRowLeavesTheAnalysisWindowWorking()
+        UiThread.Run(Sub()
+                         UiThread.StartProgram()
+                         Dim main = MyProject.Forms.Fm_main
+                         ' a row but the first is current before the window opens, and another while it is open
+                         main.Dgw_d.CurrentCell = main.Dgw_d.Rows(4).Cells(0)
+                         main.Tsb_data.PerformClick()
+                         UiThread.Pump(100)
+                         main.Dgw_d.CurrentCell = main.Dgw_d.Rows(9).Cells(1)
+                         UiThread.Pump(100)
+                         Dim f = MyProject.Forms.Fm_data
+                         Assert.Equal(9, MyProject.Forms.Fm_start.TbBindingSource.Position)
+                         Assert.Equal(71, f.Dgw_d.RowCount)
+                         Assert.Equal("当前:红球开奖", f.lb_wn_data.Text)
+                         Assert.Equal("2024070", f.Dgw_v.Rows(49).Cells(0).Value)
+                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BlueTrendViews()
         UiThread.Run(Sub()
                          Dim g = UiThread.OpenView(UiThread.OpenData(), "蓝球开奖")
