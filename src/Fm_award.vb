@@ -92,7 +92,11 @@ Public Class Fm_award
             ' Only the first ticket's length sets the format for all tickets, so every row must
             ' share it. A length of 17 is six two-digit reds with single separators, 20 puts the
             ' blue at 19, and 22 puts it at 21. Any other length of 22 or less leaves bet_type at
-            ' 0. TmpTB must hold at least one row.
+            ' 0. With no ticket in TmpTB there is nothing to check.
+            If Fm_main.TmpTB.Rows.Count = 0 Then
+                KFunc.S_MsgA("投注结果中无任何投注号码!" & vbNewLine & "请先导入投注号码。")
+                Exit Sub
+            End If
             If Fm_main.TmpTB.Rows(0).Item(0).length = 17 Then
                 bet_type = 0
             ElseIf Fm_main.TmpTB.Rows(0).Item(0).length = 20 Then

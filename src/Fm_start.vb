@@ -67,10 +67,11 @@ Public Class Fm_start
                     newsfvsion = Regex.Replace(re.Value, s_g, "")
                 End If
             End While
-            sr.Close()
-            req.Close()
         Catch ex As Exception
 
+        Finally
+            If sr IsNot Nothing Then sr.Close()
+            If req IsNot Nothing Then req.Close()
         End Try
         newsfvsion = Mid(newsfvsion, newsfvsion.IndexOf("v") + 2, newsfvsion.Length)
         If newsfvsion <> Nothing Then

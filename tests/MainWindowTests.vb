@@ -74,12 +74,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ThePrizeCheckRefusesAPeriodWithoutResultAndMoreThanOneBlue()
+    Public Sub ThePrizeCheckRefusesNoTicketsAPeriodWithoutResultAndMoreThanOneBlue()
         UiThread.Run(Sub()
                          UiThread.StartProgram()
-                         Import("04 05 18 19 20 33+07+08")
                          MyProject.Forms.Fm_main.Button86.PerformClick()
                          Dim aw = MyProject.Forms.Fm_award
+                         aw.Btn_yn_award.PerformClick()
+                         Assert.True(UiThread.Said("投注结果中无任何投注号码"))
+                         Import("04 05 18 19 20 33+07+08")
                          aw.Btn_yn_award.PerformClick()
                          Assert.True(UiThread.Said("不止一个蓝球"))
                          aw.Cmb_imp_qnum.SelectedItem = "2024071"
