@@ -187,9 +187,10 @@ Partial Public Class Fm_data
                 If c_zpei > 1 Then C_dz(3) = 1 Else C_dz(3) = 0
                 '-----------加入新数据行--------------------
                 Dgw_v.Rows.Add(s_str_z, s_str_sx)
-                ' The longest runs are updated only when the opposite result ends a run, so a run
-                ' still open at the last scored row is not folded into maxRy or max_Rd.
+                ' The longest runs are updated when the opposite result ends a run; a row with no
+                ' draw yet leaves the runs alone, and runs still open are folded in after the loop.
                 For i = 0 To C_dz.Length - 1
+                    If s_str_sx = Nothing Then Exit For
                     If C_dz(i) = 1 Then
                         zuw += 1
                         If cur_Rd(i) >= max_Rd(i) Then max_Rd(i) = cur_Rd(i)
@@ -226,6 +227,10 @@ Partial Public Class Fm_data
                 Bar.Value = j2
             End If
         Next
+        For i = 0 To maxRy.Length - 1
+            If cur_Err(i) >= maxRy(i) Then maxRy(i) = cur_Err(i)
+            If cur_Rd(i) >= max_Rd(i) Then max_Rd(i) = cur_Rd(i)
+        Next
 
 
         Bar.Value = 0
@@ -237,9 +242,9 @@ Partial Public Class Fm_data
         For j = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(j).Style.BackColor = Color.PaleGreen
         Next
-        ' The last data row is left out, so yu_Num counts only cells of earlier rows that are not
-        ' "1".
-        For k = 0 To Dgw_v.RowCount - 2
+        ' Only the zpei rows with a draw are counted, so a pending last row with "?" is left out
+        ' and yu_Num counts the cells that are not "1".
+        For k = 0 To zpei - 1
             For j = 2 To Dgw_v.ColumnCount - 2
                 If Dgw_v.Rows(k).Cells(j).Value = "1" Then
                     Dgw_v.Rows(k).Cells(j).Style.ForeColor = Color.Black

@@ -147,7 +147,8 @@ Partial Public Class Fm_data
                 For M = 0 To SrArr_G.Length - 2 Step 2
                     Dim MMM As String = SrArr_G(M)
                     Dim MM As Integer = 0
-                    If MMM <> vbNullString Then
+                    ' A row with no draw yet gets no marks, so it does not count in the runs.
+                    If MMM <> vbNullString And HQ <> vbNullString Then
                         Dim MSENN As Integer = HQ.Length
                         For I = 1 To MSENN Step 3
                             Dim MT As String = Mid(HQ, I, 2)
@@ -262,6 +263,12 @@ Partial Public Class Fm_data
                 Bar.Value = AZ
             End If
 
+        Next
+
+        ' Runs still open at the last counted draw are taken in too.
+        For I = 0 To 6
+            If DD(I) >= CC(I) Then CC(I) = DD(I)
+            If DDM(I) >= CCM(I) Then CCM(I) = DDM(I)
         Next
 
         Bar.Value = 0

@@ -8,7 +8,8 @@ Public Class FmDataViews4Tests
     ''' <summary>
     ''' 热出预测验证 (shown when Mprg is not 0): the last column 个数 holds how many of the draw's
     ''' reds are among its seven hot numbers, and the 0】-6】 breakdown counts the 46 checked draws
-    ''' only (not the four draws shown as [注册] nor the pending 2024071).
+    ''' only (not the four draws shown as [注册] nor the pending 2024071); 最大连错 takes in a run
+    ''' still open at the last checked draw.
     ''' </summary>
     <Fact>
     Public Sub HotCheckCountsItsDraws()
@@ -28,6 +29,8 @@ Public Class FmDataViews4Tests
                              Assert.Equal("0】 10   22%", s.Cells(16).Value)
                              Assert.Equal("1】 22   48%", g.Rows(s.Index + 1).Cells(16).Value)
                              Assert.Equal("3】  3    7%", g.Rows(s.Index + 3).Cells(16).Value)
+                             ' 热2 misses from 2024037 to 2024066, a run still open at the last checked draw
+                             Assert.Equal({"最大连错", "30"}, {g.Rows(s.Index + 4).Cells(1).Value, g.Rows(s.Index + 4).Cells(5).Value})
                          Finally
                              MyProject.Forms.Fm_main.Mprg = 0
                          End Try
