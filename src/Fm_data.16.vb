@@ -382,8 +382,8 @@ Partial Public Class Fm_data
                 jlhaoma = 0
                 For j = 1 To zhstr.Length Step 3
                     jlhaoma = Val(Mid(zhstr, j, 2))
-                    ' A gap is folded into the maximum only when its number is drawn, so a gap
-                    ' still running after the last draw is not in the max row.
+                    ' A gap is folded into the maximum when its number is drawn; a gap still
+                    ' running after the last draw is folded in after the loop.
                     If numorder(jlhaoma) >= lymaxtj(jlhaoma) Then
                         lymaxtj(jlhaoma) = numorder(jlhaoma)
                     End If
@@ -447,7 +447,7 @@ Partial Public Class Fm_data
         Next
         '将没有遗漏信息的展示为0
         For i = 0 To lymaxtj.Length - 1
-
+            If numorder(i) >= lymaxtj(i) Then lymaxtj(i) = numorder(i) '当前遗漏也计入最大遗漏
             ' This uses the same 154 cutoff as the ○ cells, so such a maximum prints as 0.
             If lymaxtj(i) > 154 Then
                 lymaxtj(i) = 0
@@ -540,7 +540,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '遗漏次数统计
         Dim numorder(33) As Integer '创建34个元素下标0--33,0不用(01~33),[0]=0
         Dim lymaxtj(33) As Integer '各数字的历史最大遗漏
@@ -567,8 +567,8 @@ Partial Public Class Fm_data
                 Next
                 For j = 1 To 33
                     If isnum(j) = 1 Then
-                        ' Maxima are updated only when a streak ends, so a gap or run still going
-                        ' after the last row shows only in the current columns.
+                        ' Maxima are updated when a streak ends; a gap or run still going after
+                        ' the last row is folded in before the listing.
                         If cfcs(j) >= lymaxtj(j) Then
                             lymaxtj(j) = cfcs(j)
                         End If
@@ -592,6 +592,8 @@ Partial Public Class Fm_data
         For j = 1 To 33
             Dim fromj As String = ""
             Dim pthz As String = ""
+            If cfcs(j) >= lymaxtj(j) Then lymaxtj(j) = cfcs(j) '未断的遗漏, 连出也计入最大值
+            If zdcfcs(j) >= zhs(j) Then zhs(j) = zdcfcs(j)
             ' This is the share of rows in which the number appeared, rounded to whole percent.
             ' For example, 120 of 1000 gives "12%", a share under 0.5% formats as "00" and shows
             ' as "-", and Val drops the leading zero so 5% shows as " 5%".
@@ -654,7 +656,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '遗漏次数统计
         Dim numorder(9) As Integer '创建10个元素下标0--9
         Dim lymaxtj(9) As Integer '各数字的历史最大遗漏
@@ -710,6 +712,8 @@ Partial Public Class Fm_data
         For j = 0 To 9
             Dim fromj As String = ""
             Dim pthz As String
+            If cfcs(j) >= lymaxtj(j) Then lymaxtj(j) = cfcs(j) '未断的遗漏, 连出也计入最大值
+            If zdcfcs(j) >= zhs(j) Then zhs(j) = zdcfcs(j)
             ' This is the share of rows with the digit at least once, with the same rounding and
             ' "-" rule as the red-number table.
             pthz = Format(numorder(j) / tjcs * 100, "00")

@@ -48,9 +48,8 @@ Partial Public Class Fm_data
         Bar.Value = 0
         Bar.Visible = True
         ' Value steps once per 100 rows, so it ends at RowCount \ 100 and stays within this
-        ' Maximum. For example, 1000 rows give Maximum 51 and Value reaches 10, so the assignment
-        ' never goes out of range.
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        ' Maximum. For example, 1000 rows give Maximum 11 and Value reaches 10.
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CenRed(10) As Integer
         Dim LRedMax(10) As Integer
@@ -74,10 +73,8 @@ Partial Public Class Fm_data
                 '遗漏
                 RnoArray(CenAC) = 1
                 ' For each value, a hit closes its miss streak and extends its run, and a miss
-                ' closes its run and extends its miss streak. The maximums take a streak only when
-                ' it ends. A streak still open at the last row shows only in the current column
-                ' and can be larger than the maximum: a value last hit 5 rows before the end shows
-                ' current miss 5 whatever its maximum is.
+                ' closes its run and extends its miss streak. The maximums take a streak when it
+                ' ends; a streak still open at the last row is folded in before the listing.
                 For N = 0 To 10
                     If RnoArray(N) = 1 Then
                         If LRedTMP(N) >= LRedMax(N) Then LRedMax(N) = LRedTMP(N)
@@ -99,6 +96,8 @@ Partial Public Class Fm_data
         For I = 0 To 10
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRedTMP(I) >= LRedMax(I) Then LRedMax(I) = LRedTMP(I) '未断的遗漏, 连出也计入最大值
+            If RRedTMP(I) >= RRedMax(I) Then RRedMax(I) = RRedTMP(I)
             ' The rate is rounded to a whole percent: 7 hits in 60 rows is 11.67, shown as "12%".
             ' Anything under 0.5% formats as "00" and shows "-", even for a value that was hit.
             RedR = Format(CenRed(I) / M * 100, "00")
@@ -165,7 +164,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CRS(28) As Integer
         Dim LRS(28) As Integer
@@ -205,6 +204,8 @@ Partial Public Class Fm_data
         For I = 1 To 28
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRT(I) >= LRS(I) Then LRS(I) = LRT(I) '未断的遗漏, 连出也计入最大值
+            If RRT(I) >= RRS(I) Then RRS(I) = RRT(I)
             RedR = Format(CRS(I) / M * 100, "00")
             If RedR = "00" Then
                 CenRedS = "-"
@@ -261,7 +262,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CRS(27) As Integer
         Dim LRS(27) As Integer
@@ -309,6 +310,8 @@ Partial Public Class Fm_data
         For I = 1 To 27
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRT(I) >= LRS(I) Then LRS(I) = LRT(I) '未断的遗漏, 连出也计入最大值
+            If RRT(I) >= RRS(I) Then RRS(I) = RRT(I)
             RedR = Format(CRS(I) / M * 100, "00")
             If RedR = "00" Then
                 CenRedS = "-"
@@ -365,7 +368,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CenRed(32) As Integer
         Dim LRedMax(32) As Integer
@@ -408,6 +411,8 @@ Partial Public Class Fm_data
         For I = 5 To 32
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRedTMP(I) >= LRedMax(I) Then LRedMax(I) = LRedTMP(I) '未断的遗漏, 连出也计入最大值
+            If RRedTMP(I) >= RRedMax(I) Then RRedMax(I) = RRedTMP(I)
             RedR = Format(CenRed(I) / M * 100, "00")
             If RedR = "00" Then
                 CenRedS = "-"
@@ -465,7 +470,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CenRed(183) As Integer
         Dim LRedMax(183) As Integer
@@ -513,6 +518,8 @@ Partial Public Class Fm_data
         For I = 21 To 183
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRedTMP(I) >= LRedMax(I) Then LRedMax(I) = LRedTMP(I) '未断的遗漏, 连出也计入最大值
+            If RRedTMP(I) >= RRedMax(I) Then RRedMax(I) = RRedTMP(I)
             RedR = Format(CenRed(I) / M * 100, "00")
             If RedR = "00" Then
                 CenRedS = "-"
@@ -571,7 +578,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         Dim CRS(28) As Integer
         Dim LRS(28) As Integer
@@ -615,6 +622,8 @@ Partial Public Class Fm_data
         For I = 1 To 28
             Dim CenRedS As String = ""
             Dim RedR As String
+            If LRT(I) >= LRS(I) Then LRS(I) = LRT(I) '未断的遗漏, 连出也计入最大值
+            If RRT(I) >= RRS(I) Then RRS(I) = RRT(I)
             RedR = Format(CRS(I) / M * 100, "00")
             If RedR = "00" Then
                 CenRedS = "-"

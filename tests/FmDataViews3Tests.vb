@@ -22,4 +22,29 @@ Public Class FmDataViews3Tests
                          Assert.Equal(0, Cells(g, "2024070", 7, 7)(0))
                      End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The count tables of 红球统计表 and 对号遗漏: a gap or run still open at the last draw counts in
+    ''' its maximum, so no maximum is below its current value.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenRunsCountInTheMaxima()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         For Each v In {"红球次数", "红尾次数", "红AC值", "红散度", "红偏度", "红跨度", "红和值", "红3/4位差"}
+                             For Each r As DataGridViewRow In UiThread.OpenView(f, v).Rows
+                                 Assert.True(Val(r.Cells(2).Value) >= Val(r.Cells(3).Value), v & " " & r.Cells(0).Value.ToString & " 最大遗漏")
+                                 Assert.True(Val(r.Cells(4).Value) >= Val(r.Cells(5).Value), v & " " & r.Cells(0).Value.ToString & " 最大连出")
+                             Next
+                         Next
+                         ' 13 last drawn in 2024043, 27 draws ago; 3/4位差 7 last in 2024034
+                         Assert.Equal(" 27", UiThread.OpenView(f, "红球次数").Rows(12).Cells(2).Value)
+                         Assert.Equal(" 36", UiThread.OpenView(f, "红3/4位差").Rows(6).Cells(2).Value)
+                         ' 对号遗漏: the same gap of 13 is its 历史最大遗漏
+                         Dim g = UiThread.OpenView(f, "对号遗漏")
+                         Assert.Equal("13", g.Columns(18).HeaderText)
+                         Assert.Equal(27, CInt(UiThread.RowOf(g, "2024070").Cells(18).Value))
+                         Assert.Equal(27, CInt(g.Rows(g.RowCount - 1).Cells(18).Value))
+                     End Sub)
+    End Sub
 End Class
