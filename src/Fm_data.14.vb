@@ -310,8 +310,9 @@ Partial Public Class Fm_data
         For i = 0 To I_visble '***此处计算遗漏*********************
             S_p = S_p + 1
             L_num = L_num + 1
-            ' The previous-draw strings are reset on every row. Because of this, rows 0 to 2 see
-            ' empty strings rather than the defaults declared above.
+            ' The previous-draw strings are reset on every row. Because of this, row 0 sees empty
+            ' strings rather than the defaults declared above, and rows 1 and 2 only the draws above
+            ' them.
             CF_qh = "" : CF_jg = "" : PPPP_qh = "" : PPP_qh = "" : PP_qh = ""
             D1 = 0 : S_l = i
             CF_qh = Me.Dgw_d.Rows(i).Cells(0).Value.ToString
@@ -321,12 +322,12 @@ Partial Public Class Fm_data
             If L_num > (Tsgs_T - D3) Then
                 If Me.Dgw_d.Rows(i).Cells(1).Value.ToString <> Nothing Then
                     Tsugs_T = Tsugs_T + 1
-                    If i > 2 Then PP_qh = Me.Dgw_d.Rows(i - 1).Cells(1).Value.ToString
-                    If i > 2 Then PPP_qh = Me.Dgw_d.Rows(i - 2).Cells(1).Value.ToString
+                    If i > 0 Then PP_qh = Me.Dgw_d.Rows(i - 1).Cells(1).Value.ToString
+                    If i > 1 Then PPP_qh = Me.Dgw_d.Rows(i - 2).Cells(1).Value.ToString
                     If i > 2 Then PPPP_qh = Me.Dgw_d.Rows(i - 3).Cells(1).Value.ToString
-                    ' S_f and S_e keep their last values (starting at 0) while i is 2 or less.
-                    If i > 2 Then S_f = i - 1
-                    If i > 2 Then S_e = i - 2
+                    ' S_f keeps its start value 0 on row 0, and S_e on rows 0 and 1.
+                    If i > 0 Then S_f = i - 1
+                    If i > 1 Then S_e = i - 2
                     '**************************************
                     CF_jg = Me.Dgw_d.Rows(i).Cells(1).Value.ToString
                     Me.Dgw_v.Rows.Add(CF_qh, CF_jg)
@@ -341,7 +342,7 @@ Partial Public Class Fm_data
                         ' Zstr holds strings, and VB converts "1" to a number for this test. A 1
                         ' means the rule failed for this draw. A failure ends that rule's winning
                         ' run and extends its losing run; a success does the reverse. The longest
-                        ' run is recorded only when a run ends.
+                        ' run is recorded when a run ends, and the runs still open after the loop.
                         If Zstr(J) = 1 Then  '***错误的个数
                             D1 = D1 + 1
                             If D_l(J) >= L_l(J) Then L_l(J) = D_l(J)
@@ -373,6 +374,10 @@ Partial Public Class Fm_data
                 Me.Bar.Value = Bar_n
             End If
         Next
+        For J = 0 To L_c.Length - 1 '未断的连错连对
+            If L_c(J) >= Y_l(J) Then Y_l(J) = L_c(J)
+            If D_l(J) >= L_l(J) Then L_l(J) = D_l(J)
+        Next
         '#########
         Me.Bar.Value = 0
         Me.Bar.Visible = False
@@ -385,12 +390,13 @@ Partial Public Class Fm_data
         Next
         '***************************
         '@@@@@@@@@@@@@@@@@@计算正确个数@@@@@@@@
-        For i = 0 To Me.Dgw_v.RowCount - 2
+        ' The pending draw, if any, holds "?" and is not counted.
+        For i = 0 To Me.Dgw_v.RowCount - 1
             For J = 2 To Me.Dgw_v.ColumnCount - 2
                 If Me.Dgw_v.Rows(i).Cells(J).Value = "1" Then
                     Me.Dgw_v.Rows(i).Cells(J).Style.ForeColor = Color.Black
                     Me.Dgw_v.Rows(i).Cells(J).Style.BackColor = Color.LightGray
-                Else '#######***********
+                ElseIf Me.Dgw_v.Rows(i).Cells(J).Value <> "?" Then '#######***********
                     Jg_W(J - 2) = Jg_W(J - 2) + 1
                 End If
             Next
@@ -412,7 +418,7 @@ Partial Public Class Fm_data
         For i = 2 To Me.Dgw_v.ColumnCount - 2
             ' Success rate is successes divided by listed draws. For example, 38 of 50 shows as
             ' "76%".
-            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = Format(Jg_W(i - 2) / (Tsugs_T) * 100, "0").PadLeft(2) & "%"
+            Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(i).Value = Format(IIf(Tsugs_T = 0, 0, Jg_W(i - 2) / (Tsugs_T) * 100), "0").PadLeft(2) & "%"
         Next
         Me.Dgw_v.Rows.Add()
         ' Between the label row and "最大连错" there are six footer rows, including one blank spacer.
@@ -432,7 +438,7 @@ Partial Public Class Fm_data
         ' example, 12 of 50 draws with 2 errors shows "2】 12  24%". Totals above 5 are not shown.
         For i = Me.Dgw_v.RowCount - 6 To Me.Dgw_v.RowCount - 1
             S_q = S_q + 1
-            Me.Dgw_v.Rows(i).Cells(Me.Dgw_v.ColumnCount - 1).Value = (S_q - 1) & "】" & Jg_H(S_q - 1).ToString.PadLeft(3) & Space(2) & Format(Jg_H(S_q - 1) / Tsugs_T * 100, "0").PadLeft(2) & "%"
+            Me.Dgw_v.Rows(i).Cells(Me.Dgw_v.ColumnCount - 1).Value = (S_q - 1) & "】" & Jg_H(S_q - 1).ToString.PadLeft(3) & Space(2) & Format(IIf(Tsugs_T = 0, 0, Jg_H(S_q - 1) / Tsugs_T * 100), "0").PadLeft(2) & "%"
         Next
         '*************************************
         For i = Me.Dgw_v.RowCount - 1 To Me.Dgw_v.RowCount - 5 Step -1

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports zalvizo.My
 
 ''' <summary>
 ''' 默认过滤 (the default rules of Fm_data) and 蓝球预测项, on the sample draws of zalvizo.mdb
@@ -36,6 +37,26 @@ Public Class FmDataRuleTests
                          Assert.Equal("1", v.Rows(49).Cells(9).Value)
                          '2024065: 33 in slot 6 as in 2024064, which matched 2024063 once too
                          Assert.Equal("1", v.Rows(44).Cells(8).Value)
+                         '最大连对 takes the runs still open at 2024070: 范围 7 (from 2024064), 螺旋 16
+                         Assert.Equal("  7", v.Rows(56).Cells(2).Value)
+                         Assert.Equal(" 16", v.Rows(56).Cells(16).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>With no pending draw, the last row is 2024070 and its rules are counted too.</summary>
+    <Fact>
+    Public Sub TheDefaultFilterCountsTheLastDrawWhenNoneIsPending()
+        UiThread.Run(Sub()
+                         UiThread.StartProgram()
+                         Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
+                         tb.Rows.RemoveAt(tb.Rows.Count - 1)
+                         MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                         UiThread.Pump(100)
+                         Dim v = UiThread.View(MyProject.Forms.Fm_data, "默认过滤")
+                         '范围 holds in 30 of the 50 draws, 2024070 among them
+                         Assert.Equal("统计期数", v.Rows(50).Cells(0).Value)
+                         Assert.Equal(30, v.Rows(51).Cells(2).Value)
+                         Assert.Equal("60%", v.Rows(52).Cells(2).Value)
                      End Sub)
     End Sub
 
