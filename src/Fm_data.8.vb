@@ -100,7 +100,7 @@ Partial Public Class Fm_data
 
                 ' The running gap is saved as a record before it is overwritten. Records cover
                 ' every draw, not just the shown window, and a gap still open after the last draw
-                ' is not recorded.
+                ' is recorded after the loop.
                 If tend_i(Ac) >= tend_x0(Ac) Then
                     tend_x0(Ac) = tend_i(Ac)
                 End If
@@ -138,6 +138,9 @@ Partial Public Class Fm_data
                 Bar_x += 1
                 Me.Bar.Value = Bar_x
             End If
+        Next
+        For j = 0 To tend_i.Length - 1 '未断的遗漏
+            If tend_i(j) >= tend_x0(j) Then tend_x0(j) = tend_i(j)
         Next
         '修改遗漏数据
 
@@ -276,6 +279,9 @@ Partial Public Class Fm_data
                 Bar_x += 1
                 Me.Bar.Value = Bar_x
             End If
+        Next
+        For j = 0 To tend_i.Length - 1 '未断的遗漏
+            If tend_i(j) >= tend_x0(j) Then tend_x0(j) = tend_i(j)
         Next
         '修改遗漏数据
 
@@ -433,6 +439,9 @@ Partial Public Class Fm_data
                 Bar_x += 1
                 Me.Bar.Value = Bar_x
             End If
+        Next
+        For j = 0 To tend_i.Length - 1 '未断的遗漏
+            If tend_i(j) >= tend_x0(j) Then tend_x0(j) = tend_i(j)
         Next
         '修改遗漏数据
 

@@ -47,6 +47,8 @@ Public Class FmDataViews1Tests
                          Assert.Equal("●", r.Cells(3 + 3).Value)
                          Assert.Equal(23, r.Cells(3 + 4).Value)
                          Assert.Equal(14, UiThread.RowOf(g, "2024069").Cells(3 + 3).Value)
+                         '历史最大遗漏 of AC 4 takes its gap still open at 2024070
+                         Assert.Equal(23, g.Rows(g.RowCount - 1).Cells(3 + 4).Value)
                      End Sub)
     End Sub
 End Class
