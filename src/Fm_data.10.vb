@@ -489,6 +489,7 @@ Partial Public Class Fm_data
                 ' it must be 0 to 28, and a negative value stops the whole table with a message.
                 If ji_chazhi < 0 Then
                     KFun.S_MsgA(Dgw_d.Rows(i).Cells(0).Value & "期开奖数据有错误，请检查！")
+                    Bar.Value = 0 : Bar.Visible = False
                     Return
                 End If
                 If yu_lou_z(ji_chazhi) >= zu_yl(ji_chazhi) Then zu_yl(ji_chazhi) = yu_lou_z(ji_chazhi)

@@ -374,7 +374,7 @@ Partial Public Class Fm_data
         Next
         For i = 8 To 12
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Red
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 11).Style.ForeColor = Color.Red
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i + 10).Style.ForeColor = Color.Red
         Next
         For i = 3 To Dgw_v.ColumnCount - 1 Step 5
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = "金"

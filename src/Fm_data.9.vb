@@ -508,7 +508,7 @@ Partial Public Class Fm_data
         For i = 4 To (Dgw_v.ColumnCount - 1) '列
             ' Shows the count and its share of the displayed draws. Example: 12 of 50 gives "12
             ' 24%".
-            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = nNums_ssq(i - 4).ToString + Space(3) + Format(nNums_ssq(i - 4) / nHangO_C * 100, "0") + "%"
+            Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = nNums_ssq(i - 4).ToString + Space(3) + Format(IIf(nHangO_C = 0, 0, nNums_ssq(i - 4) / nHangO_C * 100), "0") + "%"
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.PaleGreen
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.ForeColor = Color.Black
         Next
