@@ -33,15 +33,15 @@ Partial Public Class Fm_data
         For i = 0 To Dgw_v.ColumnCount - 2
             Dgw_v.Columns(i).Width = 95
         Next
-        ' The bar advances once per 100 rows against a maximum of rows/20+1, so Value never
-        ' exceeds Maximum. With 1000 rows it ends at 10 of 51.
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        ' The bar advances once per 100 rows against a maximum of rows/100+1, so Value never
+        ' exceeds Maximum. With 1000 rows it ends at 10 of 11.
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         Dim Cou(9), Cou_max(9), Cout(9), Cout_max(9), Ps(9) As Integer, pl As Integer, Hewei As String = ""
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
             geshu = geshu + 1
             ' In VB an empty string compares equal to Nothing, so rows with an empty result skip
             ' the statistics. geshu has already been raised, so those rows still count in the
-            ' frequency denominator and in the progress step.
+            ' progress step, but not in the frequency, which divides by the counted rows.
             If Fm_main.Dgw_d.Rows(i).Cells(1).Value.ToString = Nothing Then GoTo loop1
             Hewei = Fm_main.Dgw_d.Rows(i).Cells(1).Value
             sx = 0
@@ -59,14 +59,14 @@ Partial Public Class Fm_data
             Cou(sx) = Cou(sx) + 1 : ps1(sx) = 1 '总次数统计
             For pl = 0 To Cou.Length - 1
                 If ps1(pl) = 1 Then
-                    ' An absence enters Cout_max only when the digit shows up again and ends it.
-                    ' An absence still running at the last row stays in Cout only.
+                    ' An absence enters Cout_max when the digit shows up again and ends it. One
+                    ' still running at the last row is folded in when the rows are written.
                     If Cout(pl) >= Cout_max(pl) Then Cout_max(pl) = Cout(pl)
                     Cout(pl) = 0
                     Ps(pl) = Ps(pl) + 1
                 ElseIf ps1(pl) = 0 Then
-                    ' A run enters Cou_max only when it breaks, so a run still going at the last
-                    ' row appears only in Ps, the current-run column.
+                    ' A run enters Cou_max when it breaks. One still going at the last row is
+                    ' folded in when the rows are written.
                     If Ps(pl) >= Cou_max(pl) Then Cou_max(pl) = Ps(pl)
                     Ps(pl) = 0
                     Cout(pl) = Cout(pl) + 1
@@ -80,10 +80,12 @@ loop1:      If geshu Mod 100 = 0 Then
         Next
         For TJ = 0 To 9
             Dim pl1 As String, pd_c1 As String = ""
+            If Cout(TJ) >= Cout_max(TJ) Then Cout_max(TJ) = Cout(TJ)
+            If Ps(TJ) >= Cou_max(TJ) Then Cou_max(TJ) = Ps(TJ)
             ' The percentage is rounded to two digits, so 37 hits in 300 rows gives 12.33 and
             ' shows "12%". Anything under 0.5% formats as "00" and shows "-", while 100% keeps
             ' three digits.
-            pl1 = Format(Cou(TJ) / geshu * 100, "00")
+            pl1 = Format(Cou(TJ) / Cou.Sum * 100, "00")
             If pl1 = "00" Then
                 pd_c1 = "-"
             Else
@@ -129,7 +131,7 @@ loop1:      If geshu Mod 100 = 0 Then
         For idx = 0 To Dgw_v.ColumnCount - 2
             Dgw_v.Columns(idx).Width = 95
         Next
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         Dim Cou(9), Cou_max(9), Cout(9), Cout_max(9), Ps(9) As Integer
         For idx = 0 To Fm_main.Dgw_d.RowCount - 1
             geshu = geshu + 1
@@ -160,7 +162,9 @@ loop1:      If geshu Mod 100 = 0 Then
         Next
         For idx = 0 To 9
             Dim pl1 As String, pd_c1 As String = ""
-            pl1 = Format(Cou(idx) / geshu * 100, "00")
+            If Cout(idx) >= Cout_max(idx) Then Cout_max(idx) = Cout(idx)
+            If Ps(idx) >= Cou_max(idx) Then Cou_max(idx) = Ps(idx)
+            pl1 = Format(Cou(idx) / Cou.Sum * 100, "00")
             If pl1 = "00" Then
                 pd_c1 = "-"
             Else
@@ -197,7 +201,7 @@ loop1:      If geshu Mod 100 = 0 Then
         For i = 0 To Dgw_v.ColumnCount - 2
             Dgw_v.Columns(i).Width = 95
         Next
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         Dim Cou(9), Cou_max(9), Cout(9), Cout_max(9), Ps(9) As Integer
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
             geshu = geshu + 1
@@ -227,7 +231,9 @@ loop1:      If geshu Mod 100 = 0 Then
         Next
         For i = 0 To 9
             Dim pl As String, pd_c1 As String = ""
-            pl = Format(Cou(i) / geshu * 100, "00")
+            If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
+            If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
+            pl = Format(Cou(i) / Cou.Sum * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else
@@ -260,11 +266,11 @@ loop1:      If geshu Mod 100 = 0 Then
         Dgw_v.Columns(0).DefaultCellStyle.ForeColor = Color.Red
         Dgw_v.Columns(2).DefaultCellStyle.BackColor = Color.LightSteelBlue
         Dgw_v.Columns(4).DefaultCellStyle.BackColor = Color.LightSteelBlue
-        Dgw_v.Columns(Dgw_v.ColumnCount - 1).DefaultCellStyle.ForeColor = Color.Red
+        Dgw_v.Columns(Dgw_v.ColumnCount - 2).DefaultCellStyle.ForeColor = Color.Red
         For i = 0 To Dgw_v.ColumnCount - 2
             Dgw_v.Columns(i).Width = 95
         Next
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '开始统计和值中4位的出现次数次数=================================================================================================================
         Dim Cou(9), Cou_max(9), Cout(9), Cout_max(9), Ps(9) As Integer
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
@@ -295,7 +301,9 @@ loop1:      If geshu Mod 100 = 0 Then
         Next
         For i = 0 To 9
             Dim pl As String, pd_c1 As String = ""
-            pl = Format(Cou(i) / geshu * 100, "00")
+            If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
+            If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
+            pl = Format(Cou(i) / Cou.Sum * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else
@@ -332,7 +340,7 @@ loop1:      If geshu Mod 100 = 0 Then
         For i = 0 To Dgw_v.ColumnCount - 2
             Dgw_v.Columns(i).Width = 95
         Next
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '开始统计和值后3位的出现次数次数=================================================================================================================
         Dim Cou(9), Cou_max(9), Cout(9), Cout_max(9), Ps(9) As Integer
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
@@ -363,7 +371,9 @@ loop1:      If geshu Mod 100 = 0 Then
         Next
         For i = 0 To 9
             Dim pl As String, pd_c1 As String = ""
-            pl = Format(Cou(i) / geshu * 100, "00")
+            If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
+            If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
+            pl = Format(Cou(i) / Cou.Sum * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else

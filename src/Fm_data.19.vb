@@ -225,7 +225,7 @@ Partial Public Class Fm_data
         Bar.Maximum = Int(Dgw_V.RowCount / 100) + 1
 
         AH_s = "" : bAH_s = ""
-        ReDim TJ_HZM(15)
+        ReDim TJ_HZM(16)
 
         For I = 0 To Dgw_V.RowCount - 1
             AH_s = ""
@@ -456,7 +456,7 @@ Partial Public Class Fm_data
 
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         For I = 0 To Fm_main.Dgw_d.RowCount - 1
             KS = KS + 1
@@ -536,9 +536,11 @@ Partial Public Class Fm_data
             Dgw_V.Rows(Dgw_V.RowCount - 1).Cells(I).Style.ForeColor = Color.Black
             Dgw_V.Rows(Dgw_V.RowCount - 1).Cells(I).Style.BackColor = Color.PaleGreen
         Next
-        ' A3 covers every draw read and the starting gaps, not just the rows shown.
+        ' A3 covers every draw read and the starting gaps, not just the rows shown, and a gap
+        ' still open after the last draw is folded in here.
         Dgw_V.Rows.Add("", "历史最大遗漏")
         For I = 3 To Dgw_V.ColumnCount - 1
+            If SX(I - 2) >= A3(I - 2) Then A3(I - 2) = SX(I - 2)
             Dgw_V.Rows(Dgw_V.RowCount - 1).Cells(I).Value = A3(I - 2)
             Dgw_V.Rows(Dgw_V.RowCount - 1).Cells(I).Style.BackColor = Color.Khaki
             Dgw_V.Rows(Dgw_V.RowCount - 1).Cells(I).Style.ForeColor = Color.Black

@@ -97,7 +97,7 @@ Partial Public Class Fm_data
         '由于执行次数太多，仅显示进度条及百分比
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         For J_i = 0 To Fm_main.Dgw_d.RowCount - 1
             '条数统计，用于计算进度
             T_j = T_j + 1
@@ -187,8 +187,10 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i).Style.BackColor = Color.PaleGreen
         Next
 
+        ' A gap still open after the last draw counts towards the longest gap too.
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For J_i = 4 To Dgw_v.ColumnCount - 1
+            If Lq_z(J_i - 4) >= Q_Lq_z(J_i - 4) Then Q_Lq_z(J_i - 4) = Lq_z(J_i - 4)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i).Value = Q_Lq_z(J_i - 4)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i).Style.BackColor = Color.Khaki
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i).Style.ForeColor = Color.Black
@@ -578,8 +580,12 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 12).Value = He_kk_z_1_0(J_i)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 15).Value = He_kk_z_2_0(J_i)
         Next
+        ' A gap still open after the last draw counts towards the longest gap too.
         Dgw_v.Rows.Add("", "历史最大遗漏")
         For J_i = 0 To 2 - 1
+            If Ji_kk_h(J_i) >= Q_Lq_h(J_i) Then Q_Lq_h(J_i) = Ji_kk_h(J_i)
+            If Ou_kk_h(J_i) >= Q_Lq_h_1(J_i) Then Q_Lq_h_1(J_i) = Ou_kk_h(J_i)
+            If Zh_kk_h(J_i) >= Q_Lq_h_2(J_i) Then Q_Lq_h_2(J_i) = Zh_kk_h(J_i)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 3).Value = Q_Lq_h(J_i)
             '遗漏栏代码
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 5).Value = Q_Lq_h_1(J_i)
@@ -587,6 +593,9 @@ Partial Public Class Fm_data
         Next
 
         For J_i = 0 To 3 - 1
+            If He_kk_h(J_i) >= Q_Lq_h_0(J_i) Then Q_Lq_h_0(J_i) = He_kk_h(J_i)
+            If Zi_kk_h(J_i) >= Q_Lq_h_1_0(J_i) Then Q_Lq_h_1_0(J_i) = Zi_kk_h(J_i)
+            If Zo_kk_h(J_i) >= Q_Lq_h_2_0(J_i) Then Q_Lq_h_2_0(J_i) = Zo_kk_h(J_i)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 9).Value = Q_Lq_h_0(J_i)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 12).Value = Q_Lq_h_1_0(J_i)
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(J_i + 15).Value = Q_Lq_h_2_0(J_i)

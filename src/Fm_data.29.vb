@@ -210,10 +210,11 @@ Partial Public Class Fm_data
                     For J = 1 To VArr.Length - 2 Step 2
                         Idan = (J + 1) / 2 - 1
 
-                        If VArr(J) = "×" Then
+                        If VArr(J) = "×" And xKS <> Nothing Then
                             ' Zdly/Zdlc1 hold the current and longest hit runs, and Zdlx/Zddm the
                             ' current and longest miss runs. A run is folded into its maximum when
-                            ' the opposite result ends it.
+                            ' the opposite result ends it, or after the last row if it is still
+                            ' open. The pending row, with no result, counts as neither.
                             If Zdly(Idan) >= Zdlc1(Idan) Then Zdlc1(Idan) = Zdly(Idan)
                             Zdly(Idan) = 0
                             Zdlx(Idan) = Zdlx(Idan) + 1
@@ -313,6 +314,10 @@ Partial Public Class Fm_data
                 Bar.Value = ILieyc3
             End If
         Next Ilie
+        For Idan = 0 To 3
+            If Zdly(Idan) >= Zdlc1(Idan) Then Zdlc1(Idan) = Zdly(Idan)
+            If Zdlx(Idan) >= Zddm(Idan) Then Zddm(Idan) = Zdlx(Idan)
+        Next
 
 
 

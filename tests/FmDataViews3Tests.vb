@@ -22,4 +22,53 @@ Public Class FmDataViews3Tests
                          Assert.Equal(0, Cells(g, "2024070", 7, 7)(0))
                      End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 红4胆(实验项) over "10期" checks 2024061 to 2024066: a run still open at 2024066 counts
+    ''' towards 最大连错/最大连对 (banker 1 hits 065 and 066; banker 3 misses 064 and 066, with no
+    ''' banker 3 on 065; banker 4 misses 066 only).
+    ''' </summary>
+    <Fact>
+    Public Sub BankerRunsCountTheOpenRun()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         f.Cmb_d_q.SelectedItem = "10期"
+                         Dim g = UiThread.OpenView(f, "红4胆(实验项)")
+                         Dim s = UiThread.RowOf(g, "统计期数").Index
+                         Assert.Equal(6, g.Rows(s).Cells(1).Value)
+                         Dim cols = {3, 5, 7, 9}
+                         Assert.Equal({"2", "4", "2", "1"}, cols.Select(Function(c) CStr(g.Rows(s + 4).Cells(c).Value)).ToArray())
+                         Assert.Equal({"2", "1", "3", "0"}, cols.Select(Function(c) CStr(g.Rows(s + 5).Cells(c).Value)).ToArray())
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 红球合: sum tail 5 was last drawn 30 draws ago, its longest gap so far being 28; tail 6 came
+    ''' 13 times in the 70 drawn rows (the pending 2024071 is not a draw).
+    ''' </summary>
+    <Fact>
+    Public Sub SumTableTakesTheOpenGap()
+        UiThread.Run(Sub()
+                         Dim g = UiThread.OpenView(UiThread.OpenData(), "红球合")
+                         Assert.Equal(New Object() {" 30", " 30"}, Cells(g, "5", 2, 3))
+                         Assert.Equal(New Object() {" 13", "19%"}, {Cells(g, "6", 1, 1)(0), Cells(g, "6", 6, 6)(0)})
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 历史最大遗漏 takes a gap still open after 2024070: blue 03 is never drawn (78 draws with its
+    ''' starting gap), blue tail 2 last came in 2024046 (blue 12, 24 draws ago).
+    ''' </summary>
+    <Fact>
+    Public Sub BlueGapTablesTakeTheOpenGap()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Dim g = UiThread.OpenView(f, "蓝球遗漏")
+                         Assert.Equal("历史最大遗漏", g.Rows(g.RowCount - 1).Cells(1).Value)
+                         Assert.Equal(78, g.Rows(g.RowCount - 1).Cells(5).Value)
+                         g = UiThread.OpenView(f, "蓝尾遗漏")
+                         Assert.Equal("历史最大遗漏", g.Rows(g.RowCount - 1).Cells(1).Value)
+                         Assert.Equal(24, g.Rows(g.RowCount - 1).Cells(6).Value)
+                     End Sub)
+    End Sub
 End Class
