@@ -41,7 +41,7 @@ Partial Public Class Fm_data
             geshu = geshu + 1
             ' In VB an empty string compares equal to Nothing, so rows with an empty result skip
             ' the statistics. geshu has already been raised, so those rows still count in the
-            ' progress step, but not in the frequency, which divides by the counted rows.
+            ' frequency denominator and in the progress step.
             If Fm_main.Dgw_d.Rows(i).Cells(1).Value.ToString = Nothing Then GoTo loop1
             Hewei = Fm_main.Dgw_d.Rows(i).Cells(1).Value
             sx = 0
@@ -85,7 +85,7 @@ loop1:      If geshu Mod 100 = 0 Then
             ' The percentage is rounded to two digits, so 37 hits in 300 rows gives 12.33 and
             ' shows "12%". Anything under 0.5% formats as "00" and shows "-", while 100% keeps
             ' three digits.
-            pl1 = Format(Cou(TJ) / Cou.Sum * 100, "00")
+            pl1 = Format(Cou(TJ) / geshu * 100, "00")
             If pl1 = "00" Then
                 pd_c1 = "-"
             Else
@@ -164,7 +164,7 @@ loop1:      If geshu Mod 100 = 0 Then
             Dim pl1 As String, pd_c1 As String = ""
             If Cout(idx) >= Cout_max(idx) Then Cout_max(idx) = Cout(idx)
             If Ps(idx) >= Cou_max(idx) Then Cou_max(idx) = Ps(idx)
-            pl1 = Format(Cou(idx) / Cou.Sum * 100, "00")
+            pl1 = Format(Cou(idx) / geshu * 100, "00")
             If pl1 = "00" Then
                 pd_c1 = "-"
             Else
@@ -233,7 +233,7 @@ loop1:      If geshu Mod 100 = 0 Then
             Dim pl As String, pd_c1 As String = ""
             If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
             If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
-            pl = Format(Cou(i) / Cou.Sum * 100, "00")
+            pl = Format(Cou(i) / geshu * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else
@@ -303,7 +303,7 @@ loop1:      If geshu Mod 100 = 0 Then
             Dim pl As String, pd_c1 As String = ""
             If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
             If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
-            pl = Format(Cou(i) / Cou.Sum * 100, "00")
+            pl = Format(Cou(i) / geshu * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else
@@ -373,7 +373,7 @@ loop1:      If geshu Mod 100 = 0 Then
             Dim pl As String, pd_c1 As String = ""
             If Cout(i) >= Cout_max(i) Then Cout_max(i) = Cout(i)
             If Ps(i) >= Cou_max(i) Then Cou_max(i) = Ps(i)
-            pl = Format(Cou(i) / Cou.Sum * 100, "00")
+            pl = Format(Cou(i) / geshu * 100, "00")
             If pl = "00" Then
                 pd_c1 = "-"
             Else

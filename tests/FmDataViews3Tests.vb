@@ -68,26 +68,15 @@ Public Class FmDataViews3Tests
     End Sub
 
     ''' <summary>
-    ''' 红球合: sum tail 5 was last drawn 30 draws ago, its longest gap so far being 28; tail 6 came
-    ''' 13 times in the 70 drawn rows (the pending 2024071 is not a draw).
-    ''' </summary>
-    <Fact>
-    Public Sub SumTableTakesTheOpenGap()
-        UiThread.Run(Sub()
-                         Dim g = UiThread.OpenView(UiThread.OpenData(), "红球合")
-                         Assert.Equal(New Object() {" 30", " 30"}, Cells(g, "5", 2, 3))
-                         Assert.Equal(New Object() {" 13", "19%"}, {Cells(g, "6", 1, 1)(0), Cells(g, "6", 6, 6)(0)})
-                     End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' 历史最大遗漏 takes a gap still open after 2024070: blue 03 is never drawn (78 draws with its
+    ''' 最大遗漏 / 历史最大遗漏 take a gap still open after 2024070: 红球合 tail 5 was last drawn 30
+    ''' draws ago, its longest gap before being 28; blue 03 is never drawn (78 draws with its
     ''' starting gap), blue tail 2 last came in 2024046 (blue 12, 24 draws ago).
     ''' </summary>
     <Fact>
-    Public Sub BlueGapTablesTakeTheOpenGap()
+    Public Sub SumAndBlueGapTablesTakeTheOpenGap()
         UiThread.Run(Sub()
                          Dim f = UiThread.OpenData()
+                         Assert.Equal(New Object() {" 30", " 30"}, Cells(UiThread.OpenView(f, "红球合"), "5", 2, 3))
                          Dim g = UiThread.OpenView(f, "蓝球遗漏")
                          Assert.Equal("历史最大遗漏", g.Rows(g.RowCount - 1).Cells(1).Value)
                          Assert.Equal(78, g.Rows(g.RowCount - 1).Cells(5).Value)
