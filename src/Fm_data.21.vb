@@ -73,9 +73,9 @@ Partial Public Class Fm_data
         End If
         Bar.Value = 0
         Bar.Visible = True
-        ' The bar advances once per 100 rows against a maximum of rows / 20, so Value stays under
+        ' The bar advances once per 100 rows against a maximum of rows / 100, so Value stays under
         ' Maximum.
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20)
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100)
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
             s += 1
             Dim No As String = "", kj As String = "", Bu As String = ""
@@ -88,8 +88,8 @@ Partial Public Class Fm_data
                 ' The group index is 0 for A (04 08 12 16), 1 for B, 2 for C and 3 for D, so 13
                 ' Mod 4 = 1 gives B. It selects both the entry in whu and the label in fz_th.
                 j = Val(Bu) Mod 4
-                ' The longest gap is stored only when the group comes up again, so a gap still
-                ' running at the end is not counted in yl.
+                ' The longest gap is stored when the group comes up again, and after the loop
+                ' for a gap still running at the end.
                 If whu(j) >= yl(j) Then yl(j) = whu(j)
                 whu(j) = KM
                 For m As Integer = 0 To whu.Length - 1
@@ -118,6 +118,9 @@ Partial Public Class Fm_data
                 c += 1
                 Bar.Value = c
             End If
+        Next
+        For j = 0 To whu.Length - 1
+            If whu(j) >= yl(j) Then yl(j) = whu(j)
         Next
         For i = 0 To Dgw_v.RowCount - 1
             For k As Integer = 4 To Dgw_v.ColumnCount - 1
@@ -179,7 +182,7 @@ Partial Public Class Fm_data
         Next
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '--------------------------------------------------------------------------------------------------------------
         ReDim cl(16) : ReDim yl(16) : ReDim scl(16) : ReDim syl(16) : ReDim scx(16)
         '相应的记录 出现次数 最大遗漏 当前遗漏 最大连出 当前连出
@@ -202,8 +205,7 @@ Partial Public Class Fm_data
                     If tb(j) = 1 Then ' 值为有记录时
                         ' A hit closes the running gap into the longest gap and grows the streak.
                         ' A miss closes the streak into the longest streak and grows the gap. A
-                        ' gap or streak still running at the end is not in yl or scx, so the
-                        ' current values can exceed them.
+                        ' gap or streak still running at the end is folded in after the loop.
                         If scl(j) >= yl(j) Then yl(j) = scl(j)
                         scl(j) = 0
                         syl(j) += 1
@@ -220,6 +222,10 @@ Partial Public Class Fm_data
                 Bar.Value = z
             End If
         Next          '0-----------控制记录数
+        For j = 1 To 16
+            If scl(j) >= yl(j) Then yl(j) = scl(j)
+            If syl(j) >= scx(j) Then scx(j) = syl(j)
+        Next
         '------------------------------------------------------------------------
         For i = 1 To 16
             Dim vr As String '显示值暂存
@@ -273,7 +279,7 @@ Partial Public Class Fm_data
         Next
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '--------------------------------------------------------------------------------------------------------------
         ReDim cl(9) : ReDim yl(9) : ReDim scl(9) : ReDim syl(9) : ReDim scx(9)
         '相应的记录 出现次数 最大遗漏 当前遗漏 最大连出 当前连出
@@ -316,6 +322,10 @@ Partial Public Class Fm_data
                 Bar.Value = z
             End If
         Next          '0-----------控制记录数
+        For j = 0 To 9
+            If scl(j) >= yl(j) Then yl(j) = scl(j)
+            If syl(j) >= scx(j) Then scx(j) = syl(j)
+        Next
         '------------------------------------------------------------------------
         For i = 0 To 9
             Dim vr As String '显示值暂存
@@ -365,7 +375,7 @@ Partial Public Class Fm_data
         '--------------------------------------------------------
         Bar.Value = 0
         Bar.Visible = True
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20) + 1
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
         '---------------------[ 针对赋值 ]-------------------------------------------------------------
         ReDim cl(3) : ReDim yl(3) : ReDim scl(3) : ReDim syl(3) : ReDim scx(3)
         '----------------------------------------------------------------------------------------------
@@ -399,6 +409,10 @@ Partial Public Class Fm_data
                 Bar.Value = z
             End If
         Next          '0-----------控制记录数
+        For j = 0 To 3
+            If scl(j) >= yl(j) Then yl(j) = scl(j)
+            If syl(j) >= scx(j) Then scx(j) = syl(j)
+        Next
         '------------------------------------------------------------------------
         Dim fz(3) As String
         fz(0) = "A 组[/4=0]"

@@ -141,7 +141,9 @@ Partial Public Class Fm_data
             End If
         Next
         For I = 0 To 4
-            ' A longest gap above 154 is reported as 0.
+            ' The gap still running at the end counts too. A longest gap above 154 is reported
+            ' as 0.
+            If SY(I) >= SYZD(I) Then SYZD(I) = SY(I)
             If SYZD(I) > 154 Then
                 SYZD(I) = 0
             End If

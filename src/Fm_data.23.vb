@@ -465,10 +465,13 @@ Partial Public Class Fm_data '双色球数据管理
                 Dgw_v.Rows.Add(str_q, str_jg)
 
                 For a = 1 To str_hzjs.Length - 1 Step 2
+                    ' The pending row has no draw, so its checks take no part in the runs.
+                    If Dgw_d.Rows(x).Cells(1).Value.ToString = Nothing Then Exit For
                     idx = (a + 1) / 2 - 1
                     If str_hzjs(a) = "×" Then
                         ' y2 and x2 are the current runs of "√" and "×". The longest runs u and d
-                        ' are only updated when a run is broken by the opposite mark.
+                        ' are updated when a run is broken by the opposite mark, and after the
+                        ' loop for the runs still open.
                         If y2(idx) >= u(idx) Then u(idx) = y2(idx)
                         y2(idx) = 0
                         x2(idx) += 1
@@ -500,6 +503,10 @@ Partial Public Class Fm_data '双色球数据管理
             End If
 
         Next
+        For a = 0 To u.Length - 1
+            If y2(a) >= u(a) Then u(a) = y2(a)
+            If x2(a) >= d(a) Then d(a) = x2(a)
+        Next
 
         Bar.Value = 0
         Bar.Visible = False
@@ -508,8 +515,8 @@ Partial Public Class Fm_data '双色球数据管理
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Style.BackColor = Color.PaleGreen
         Next
 
-        ' The last row is the pending draw, so it is left out of the "√" counts.
-        For y = 0 To Dgw_v.RowCount - 2
+        ' The pending draw's "?" checks are not counted as "√".
+        For y = 0 To Dgw_v.RowCount - 1
             For x = 3 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(y).Cells(x).Value = "×" Then
                     Dgw_v.Rows(y).Cells(x).Style.ForeColor = Color.Black
@@ -677,6 +684,7 @@ Partial Public Class Fm_data '双色球数据管理
                 Dgw_v.Rows.Add(str_q, str_b)
 
                 For a = 1 To str_hzjs.Length - 1 Step 2
+                    If Dgw_d.Rows(x).Cells(1).Value.ToString = Nothing Then Exit For
                     idx = (a + 1) / 2 - 1
                     If str_hzjs(a) = "×" Then
                         If y2(idx) >= u(idx) Then u(idx) = y2(idx)
@@ -709,6 +717,10 @@ Partial Public Class Fm_data '双色球数据管理
             End If
 
         Next
+        For a = 0 To u.Length - 1
+            If y2(a) >= u(a) Then u(a) = y2(a)
+            If x2(a) >= d(a) Then d(a) = x2(a)
+        Next
 
         Bar.Value = 0
         Bar.Visible = False
@@ -717,8 +729,8 @@ Partial Public Class Fm_data '双色球数据管理
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Style.BackColor = Color.PaleGreen
         Next
 
-        ' The last row is the pending draw, so it is left out of the "√" counts.
-        For y = 0 To Dgw_v.RowCount - 2
+        ' The pending draw's "?" checks are not counted as "√".
+        For y = 0 To Dgw_v.RowCount - 1
             For x = 3 To Dgw_v.ColumnCount - 1 Step 2
                 If Dgw_v.Rows(y).Cells(x).Value = "×" Then
                     Dgw_v.Rows(y).Cells(x).Style.ForeColor = Color.Black

@@ -228,12 +228,15 @@ Partial Public Class Fm_data
                 ''------------写入--------------------
                 If KJHSDAKW = 1 Then
                     Dgw_v.Rows.Add(Wq1, Wq2)
-                    If N1 < Zr Then
+                    If Wq2 <> Nothing Then
                         Ju10(N1a) = Ju10(N1a) + 1
                     End If
                     For Ai = 1 To YuCe.Length - 1 Step 2  '第ai个
+                        ' The pending row has no draw, so its checks take no part in the runs.
+                        If Wq2 = Nothing Then Exit For
                         ' Check slots 1, 3, 5, 7, 9 map to counters 0 to 4. Ju6 and Ju8 are the
-                        ' current miss and hit runs, and Ju7 and Ju9 are their maxima.
+                        ' current miss and hit runs, and Ju7 and Ju9 are their maxima, folded in
+                        ' after the loop for the runs still open.
                         Bi = (Ai + 1) / 2 - 1
                         If YuCe(Ai) = "×" Or YuCe(Ai) = "0" Then   '是错时，主数组归0，副数组加1，输出
                             If Ju8(Bi) >= Ju9(Bi) Then
@@ -266,7 +269,6 @@ Partial Public Class Fm_data
                 Else
                     ' Rows from Zr-4 onward show only the period, the result and Wo2.
                     If N1 < Zr - 4 Then
-                        Ju10(N1a) = Ju10(N1a) + 1
                         Dgw_v.Rows.Add(Wq1, Wq2)
                         For Ai = 1 To YuCe.Length - 1 Step 2
                             Bi = (Ai + 1) / 2 - 1
@@ -289,6 +291,7 @@ Partial Public Class Fm_data
                         ' also leaves the checks as "?".
                         If (Dgw_d.Rows(N1).Cells(2).Value.ToString <> Nothing) And Dgw_d.Rows(N1).Cells(2).Value <> "[注册]" Then
                             N2 = N2 + 1
+                            Ju10(N1a) = Ju10(N1a) + 1
                             For Bi = 2 To Dgw_v.ColumnCount - 1     '写通杀，首尾码，出尾，配对及验
                                 Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(Bi).Value = YuCe(Bi - 2)
                             Next
@@ -309,6 +312,10 @@ Partial Public Class Fm_data
                 Bar.Value = N7
             End If
         Next
+        For Bi = 0 To Ju7.Length - 1
+            If Ju6(Bi) >= Ju7(Bi) Then Ju7(Bi) = Ju6(Bi)
+            If Ju8(Bi) >= Ju9(Bi) Then Ju9(Bi) = Ju8(Bi)
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -316,16 +323,15 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(N1).Style.BackColor = Color.PaleGreen
         Next
         Dim N3b As Integer
-        ' This stops at RowCount-2, so the last row is left out. Its "?" checks must not count as
-        ' hits.
-        For N1 = 0 To Dgw_v.RowCount - 2 '遍历每一行，若出现3列不空，第4列，若为0，或×，设字、背景色，输出D5（i）=d5（i）+1
+        ' "?" checks, of the pending row or of a row left unchecked, are not counted as hits.
+        For N1 = 0 To Dgw_v.RowCount - 1 '遍历每一行，若出现3列不空，第4列，若为0，或×，设字、背景色，输出D5（i）=d5（i）+1
             N3b = Dgw_v.ColumnCount - 1
             For N3 = 3 To N3b Step 2
                 If Dgw_v.Rows(N1).Cells(N3).Value <> Nothing Then
                     If Dgw_v.Rows(N1).Cells(N3).Value = "×" Or Dgw_v.Rows(N1).Cells(N3).Value = "0" Then
                         Dgw_v.Rows(N1).Cells(N3).Style.ForeColor = Color.Black
                         Dgw_v.Rows(N1).Cells(N3).Style.BackColor = Color.LightGray
-                    Else
+                    ElseIf Dgw_v.Rows(N1).Cells(N3).Value <> "?" Then
                         Ju5((N3 - 1) / 2 - 1) = Ju5((N3 - 1) / 2 - 1) + 1
                     End If
                 End If

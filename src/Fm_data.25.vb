@@ -267,13 +267,15 @@ Partial Public Class Fm_data
                 If KJHSDAKW = 1 Then
                     ' The row after the last draw has no result, so it stays out of the hit
                     ' distribution.
-                    If I < yz_z_q Then
+                    If s2 <> "" Then
                         ' zhdf_n has slots 0 to 6, so F_TSameSSQ must return 0 to 6 here or this
                         ' line throws.
                         zhdf_n(ygh) = zhdf_n(ygh) + 1
                     End If
                     Dgw_v.Rows.Add(s0, s2)
                     For ii = 1 To jhu.Length - 1 Step 2
+                        ' The row after the last draw takes no part in the runs either.
+                        If s2 = "" Then Exit For
                         Dim i_h As Integer
                         i_h = (ii + 1) / 2 - 1
                         ' A row is a miss on "×", on "0", or on a number above 3. "√" reads as 0
@@ -281,7 +283,8 @@ Partial Public Class Fm_data
                         ' only for 1 to 3.
                         If jhu(ii) = "×" Or jhu(ii) = "0" Or Val(jhu(ii)) > 3 Then
                             ' h_hit holds the longest run of hits and hit_s the longest run of
-                            ' misses. Each maximum is taken when a run ends.
+                            ' misses. Each maximum is taken when a run ends, and after the loop
+                            ' for the runs still open.
                             If hc_hit(i_h) >= h_hit(i_h) Then
                                 h_hit(i_h) = hc_hit(i_h)
                             End If
@@ -372,6 +375,10 @@ Partial Public Class Fm_data
                 Bar.Value = jds
             End If
         Next I
+        For ii = 0 To hit_s.Length - 1
+            If hit_c(ii) >= hit_s(ii) Then hit_s(ii) = hit_c(ii)
+            If hc_hit(ii) >= h_hit(ii) Then h_hit(ii) = hc_hit(ii)
+        Next
         Bar.Value = 0
         Bar.Visible = False
 
@@ -445,16 +452,17 @@ Partial Public Class Fm_data
             ZHDF(I) = I.ToString & "】" & zhdf_n(I).ToString.PadLeft(3) & Format(((zhdf_n(I) / zb) * 100), "0").PadLeft(5) & "%"
         Next
         Dgw_v.Rows.Add()
+        Dgw_v.Rows.Add()
         jds = 0
-        ' The six bottom rows take ZHDF entries 0 to 5 in the second-to-last column.
-        For I = Dgw_v.RowCount - 6 To Dgw_v.RowCount - 1
+        ' The seven bottom rows take ZHDF entries 0 to 6 in the second-to-last column.
+        For I = Dgw_v.RowCount - 7 To Dgw_v.RowCount - 1
             jds = jds + 1
             Dgw_v.Rows(I).Cells(Dgw_v.ColumnCount - 2).Value = ZHDF(jds - 1)
             Dgw_v.Rows(I).Cells(Dgw_v.ColumnCount - 2).Style.ForeColor = Color.Blue
         Next I
 
-        ' This covers the same six rows, so the column-title row keeps its Gainsboro shading.
-        For I = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 6 Step -1
+        ' This covers the same seven rows, so the column-title row keeps its Gainsboro shading.
+        For I = Dgw_v.RowCount - 1 To Dgw_v.RowCount - 7 Step -1
             For ii = 0 To Dgw_v.ColumnCount - 1
                 Dgw_v.Rows(I).Cells(ii).Style.BackColor = Color.Khaki
             Next

@@ -367,11 +367,13 @@ Partial Public Class Fm_data
                 End If
                 Dgw_v.Rows.Add(w1, m1)
                 For x = 0 To sp.Length - 1
+                    ' The row still to be drawn takes no part in the runs.
+                    If m1 = Nothing Then Exit For
                     If sp(x) = "×" Then
                         '错1项,
                         q = q + 1
-                        ' A run's length is compared with the longest only when the opposite
-                        ' outcome ends it.
+                        ' A run's length is compared with the longest when the opposite outcome
+                        ' ends it, and after the loop for the runs still open.
                         If ar4(x) >= ar5(x) Then
                             ar5(x) = ar4(x) '取最大
                         End If
@@ -406,6 +408,10 @@ Partial Public Class Fm_data
                 Bar.Value = y
             End If
         Next
+        For x = 0 To ar2.Length - 1
+            If ar2(x) >= ar3(x) Then ar3(x) = ar2(x)
+            If ar4(x) >= ar5(x) Then ar5(x) = ar4(x)
+        Next
         Bar.Value = 0
         Bar.Visible = False
         For i = 0 To Dgw_v.RowCount - 1
@@ -419,13 +425,13 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(j).Style.BackColor = Color.PaleGreen
         Next
 
-        ' The final row is left out of the success counts.
-        For i = 0 To Dgw_v.RowCount - 2
+        ' The "?" marks of the row still to be drawn are not counted as successes.
+        For i = 0 To Dgw_v.RowCount - 1
             For j = 2 To Dgw_v.ColumnCount - 2
                 If Dgw_v.Rows(i).Cells(j).Value = "×" Then
                     Dgw_v.Rows(i).Cells(j).Style.ForeColor = Color.Black
                     Dgw_v.Rows(i).Cells(j).Style.BackColor = Color.LightGray
-                Else
+                ElseIf Dgw_v.Rows(i).Cells(j).Value = "√" Then
                     ar6(j - 2) = ar6(j - 2) + 1
                 End If
             Next

@@ -33,4 +33,109 @@ Public Class FmDataViews4Tests
                          End Try
                      End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The 最大连错 and 最大连对 rows of the check views hold the longest runs of misses and hits
+    ''' among the checked draws, the run still open at the last of them included.
+    ''' </summary>
+    <Fact>
+    Public Sub LongestRunsTakeTheLastRun()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Dim g = UiThread.OpenView(f, "红球1-5项")
+                         ' 杀三/四差 holds in all 50 draws
+                         Assert.Equal(50, CInt(LabelRow(g, "最大连对").Cells(11).Value))
+                         Runs(g, 3, 5, 7, 9, 11)
+                         Runs(UiThread.OpenView(f, "蓝球预测项"), 3, 5)
+                         Runs(UiThread.OpenView(f, "红球6-10项"), 3, 5, 7, 9, 11)
+                         Runs(UiThread.OpenView(f, "红球11-15项"), 3, 5, 7, 9, 11)
+                         Runs(UiThread.OpenView(f, "红预测总容错"), Enumerable.Range(2, 15).ToArray())
+                         ' 10期: 2024061 to 2024066 checked, 杀首尾配对 holding in all six
+                         f.Cmb_d_q.SelectedItem = "10期"
+                         Runs(UiThread.OpenView(f, "红球6-10项"), 3, 5, 7, 9, 11)
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 红球6-10项 with the blue of 2024060 not yet entered: that draw's checks show "?", and
+    ''' 正确期数 and the 个/次/比率 lines leave it out as 统计期数 (45) does.
+    ''' </summary>
+    <Fact>
+    Public Sub KillChecksCountOnlyCheckedDraws()
+        UiThread.Run(Sub()
+                         UiThread.StartProgram()
+                         MyProject.Forms.Fm_start.ZalvizoDataSet.tb.Rows(59)(2) = ""
+                         MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                         UiThread.Pump(100)
+                         Dim g = UiThread.OpenView(MyProject.Forms.Fm_data, "红球6-10项")
+                         Assert.Equal("?", UiThread.RowOf(g, "2024060").Cells(3).Value)
+                         Dim s = UiThread.RowOf(g, "统计期数")
+                         Assert.Equal(45, s.Cells(1).Value)
+                         For c = 3 To 11 Step 2
+                             Dim ok = 0
+                             For i = 0 To s.Index - 1
+                                 Dim v = CStr(g.Rows(i).Cells(c).Value)
+                                 If v <> "" AndAlso v <> "?" AndAlso v <> "×" AndAlso v <> "0" Then ok += 1
+                             Next
+                             Assert.Equal(ok, CInt(g.Rows(s.Index + 1).Cells(c).Value))
+                         Next
+                         ' "0]   8  17%": draws by how many tail groups came
+                         Assert.Equal(45, Enumerable.Range(s.Index + 2, 4).Sum(Function(i) CInt(Val(Mid(CStr(g.Rows(i).Cells(8).Value), 3, 4)))))
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The longest gaps and streaks of the blue views count the ones still running at the last
+    ''' draw. With 06 drawn in 2024061 (for 16) and 2024070 (for 07), group A (04 08 12 16) last
+    ''' comes in 2024060 and 火 (tails 2 and 7) in 2024050.
+    ''' </summary>
+    <Fact>
+    Public Sub LongestGapsTakeTheGapStillRunning()
+        UiThread.Run(Sub()
+                         UiThread.StartProgram()
+                         Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
+                         tb.Rows(60)(2) = "06" : tb.Rows(69)(2) = "06"
+                         MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                         UiThread.Pump(100)
+                         Dim f = MyProject.Forms.Fm_data
+                         ' 历史最大遗漏 of A and of 火
+                         Dim g = UiThread.OpenView(f, "蓝球分组")
+                         Assert.Equal(10, CInt(g.Rows(g.RowCount - 1).Cells(4).Value))
+                         g = UiThread.OpenView(f, "蓝球五行")
+                         Assert.Equal(20, CInt(g.Rows(g.RowCount - 1).Cells(7).Value))
+                         ' 最大遗漏 and 最大连出 are at least 当前遗漏 and 当前连出 (02 has 35 and 03 70 now)
+                         For Each v In {"蓝球次数", "蓝尾次数", "分组统计"}
+                             For Each r As DataGridViewRow In UiThread.OpenView(f, v).Rows
+                                 Assert.True(CInt(r.Cells(2).Value) >= CInt(r.Cells(3).Value), v & r.Index)
+                                 Assert.True(CInt(r.Cells(4).Value) >= CInt(r.Cells(5).Value), v & r.Index)
+                             Next
+                         Next
+                     End Sub)
+    End Sub
+
+    ''' <summary>The first row whose cell 1 reads text.</summary>
+    Private Shared Function LabelRow(ByVal g As DataGridView, ByVal text As String) As DataGridViewRow
+        Return g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = text)
+    End Function
+
+    ''' <summary>
+    ''' Asserts that 最大连错 and 最大连对 of each column hold its longest runs of misses ("×", "0" or
+    ''' a count above 3) and hits among the marks above 统计期数; "?" and empty cells are no draws.
+    ''' </summary>
+    Private Shared Sub Runs(ByVal g As DataGridView, ByVal ParamArray cols() As Integer)
+        Dim last = UiThread.RowOf(g, "统计期数").Index - 1
+        For Each c In cols
+            Dim run(1), max(1) As Integer
+            For i = 0 To last
+                Dim v = CStr(g.Rows(i).Cells(c).Value)
+                If v <> "" AndAlso v <> "?" Then
+                    Dim k = If(v = "×" OrElse v = "0" OrElse Val(v) > 3, 0, 1)
+                    run(k) += 1 : run(1 - k) = 0
+                    max(k) = Math.Max(max(k), run(k))
+                End If
+            Next
+            Assert.Equal(max(0), CInt(LabelRow(g, "最大连错").Cells(c).Value))
+            Assert.Equal(max(1), CInt(LabelRow(g, "最大连对").Cells(c).Value))
+        Next
+    End Sub
 End Class
