@@ -634,7 +634,10 @@ Partial Public Class Fm_data
         '保留最后一期形态
         i3 = ""
         ' This builds the exclusion for the next draw from the last listed draw, so at least one
-        ' listed row is needed. ch_ma keeps its value from the last loop pass.
+        ' listed row is needed. ch_ma keeps its value from the last loop pass, built for the grid's
+        ' last row (cs is now RowCount); when that row is drawn, the next draw takes it from the
+        ' three latest draws, joined as in the loop.
+        If cs > 2 AndAlso Dgw_d.Rows(cs - 1).Cells(1).Value.ToString <> Nothing Then ch_ma = KFun.F_StrN(Dgw_d.Rows(cs - 1).Cells(1).Value.ToString & Dgw_d.Rows(cs - 3).Cells(1).Value.ToString & Dgw_d.Rows(cs - 2).Cells(1).Value.ToString)
         cdr = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(1).Value.ToString
         cac = F_JH_cuwei(ch_ma)
         i = 0

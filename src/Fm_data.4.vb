@@ -362,7 +362,10 @@ Partial Public Class Fm_data
         '开奖期杀遗漏
         pzzh = ""
         ' Uses the last displayed row's draw and the sString left from the final loop pass, so at
-        ' least one row must have been displayed.
+        ' least one row must have been displayed. That sString was built for the grid's last row (a
+        ' is now RowCount); when that row is drawn, the next draw takes it from the three latest
+        ' draws, joined as in the loop.
+        If a > 2 AndAlso Dgw_d.Rows(a - 1).Cells(1).Value.ToString <> "" Then sString = KFun.F_StrN(Dgw_d.Rows(a - 1).Cells(1).Value.ToString + Dgw_d.Rows(a - 3).Cells(1).Value.ToString + Dgw_d.Rows(a - 2).Cells(1).Value.ToString)
         pzdm = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(1).Value.ToString    '开奖期号码
         sString2 = F_JH_cuwei(sString)
         pz = 0

@@ -12,14 +12,12 @@ Partial Public Class Fm_data
         Dim num_g_tj, num_z_tj, num_tj As Integer        'dgw_d统计期，dgw_v统计期
         nrow = 0 : num_start = 0
         ' num_start becomes the index just after the last drawn row, so the main loop also covers
-        ' the first undrawn issue. If the last drawn row is the grid's final row, num_start stays
-        ' 0.
+        ' the first undrawn issue. If the last drawn row is the grid's final row, num_start is
+        ' RowCount and no undrawn issue is listed.
         For i = Dgw_d.RowCount - 1 To 0 Step -1
             If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
-                If (i + 1) <= (Dgw_d.RowCount - 1) Then
-                    num_start = i + 1                    'dgw的起始行
-                    Exit For
-                End If
+                num_start = i + 1                    'dgw的起始行
+                Exit For
             End If
         Next
         Dim col(7) As DataGridViewTextBoxColumn
@@ -72,7 +70,7 @@ Partial Public Class Fm_data
         Dim num_w() As Integer = {0, 0, 0, 0, 0, 0, 0}
         Dim num_d_q As String = "" : Dim num_d As String = ""
         Dim wh As Integer
-        For i = 0 To num_start
+        For i = 0 To Math.Min(num_start, Dgw_d.RowCount - 1)
             num_z_tj = num_z_tj + 1       '总期数
             num_d_q = "" : num_d = ""
             Dim num_z_cwh(2) As Integer   '中位位置
@@ -108,7 +106,7 @@ Partial Public Class Fm_data
                 Next
             End If
             ' Same window rule: only the last num_cmb drawn issues are shown, plus the undrawn row
-            ' at num_start.
+            ' at num_start if there is one.
             If num_g_tj > num_tj - num_cmb Then '起始期数50
                 nrow_cmb += 1
                 ' The row at num_start has no result to count, so it stays out of the tallies and
@@ -161,7 +159,7 @@ Partial Public Class Fm_data
             ' After the sort, this is the last data row.
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(j).Style.BackColor = Color.PaleGreen
         Next
-        Dgw_v.Rows.Add("统计期", nrow_cmb - 1)
+        Dgw_v.Rows.Add("统计期", nrow_cmb - IIf(num_start < Dgw_d.RowCount, 1, 0))
         For i = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Style.BackColor = Color.Gainsboro
         Next
@@ -169,9 +167,10 @@ Partial Public Class Fm_data
             Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(i).Value = str_zs(i)
         Next
         Dim str_zs1(6) As String, str_zs2(6) As String, str_zs3(6) As String
-        ' The ratios are of the counted issues: the split rows (nrow) less the undrawn one; at
-        ' least 1, so none divides by zero. For example, 12 hits over 50 formats as "2】  12   24%".
-        nrow_cmb = nrow - 1 : If nrow_cmb <= 0 Then nrow_cmb = 1
+        ' The ratios are of the counted issues: the split rows (nrow) less the undrawn one, if
+        ' listed; at least 1, so none divides by zero. For example, 12 hits over 50 formats as
+        ' "2】  12   24%".
+        nrow_cmb = nrow - IIf(num_start < Dgw_d.RowCount, 1, 0) : If nrow_cmb <= 0 Then nrow_cmb = 1
         For i = 0 To num_z.Length - 1
             str_zs1(i) = i.ToString & "】" & num_z(i).ToString.PadLeft(4) & Format(num_z(i) / nrow_cmb * 100, "0").PadLeft(5) & "%"
         Next

@@ -1,3 +1,5 @@
+Imports zalvizo.My
+
 ''' <summary>
 ''' Views of Fm_data.vb and Fm_data.2-7.vb on the sample draws of zalvizo.mdb (2024001 to 2024070
 ''' drawn, 2024071 pending), opened through the tree as a user selects them.
@@ -9,6 +11,11 @@ Public Class FmDataViews1Tests
             If CStr(r.Cells(1).Value) = "开出统计" Then Return g.Rows(r.Index + 1 + k)
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>The kill digit shown for the next draw, column 5 of the "开奖期" row.</summary>
+    Private Shared Function NextKill(ByVal g As DataGridView) As Object
+        Return UiThread.RowOf(g, "开奖期").Cells(5).Value
     End Function
 
     ''' <summary>
@@ -47,6 +54,37 @@ Public Class FmDataViews1Tests
                          Assert.Equal("●", r.Cells(3 + 3).Value)
                          Assert.Equal(23, r.Cells(3 + 4).Value)
                          Assert.Equal(14, UiThread.RowOf(g, "2024069").Cells(3 + 3).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 2024071 drawn as a user enters it (02 07 11 19 25 32 + 05), so no period is pending.
+    ''' 冷热温号 counts 2024071 (cold 25, warm 02 07 11 32, hot 19) among 50 draws. The kill digits
+    ''' for the next draw (出尾遗漏 as shown when Mprg is not 0, and 尾余遗漏) come from the latest
+    ''' draws, the same as once 2024072 is added.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryPeriodDrawn()
+        UiThread.Run(Sub()
+                         Try
+                             UiThread.StartProgram()
+                             MyProject.Forms.Fm_main.Mprg = 1
+                             Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
+                             tb.Rows(70)(1) = "02 07 11 19 25 32" : tb.Rows(70)(2) = "05"
+                             MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                             UiThread.Pump(100)
+                             Dim f = MyProject.Forms.Fm_data
+                             Dim g = UiThread.View(f, "冷热温号")
+                             Dim r = UiThread.RowOf(g, "2024071")
+                             Assert.Equal(New Object() {1, 4, 1}, {r.Cells(3).Value, r.Cells(5).Value, r.Cells(7).Value})
+                             Assert.Equal(50, UiThread.RowOf(g, "统计期").Cells(1).Value)
+                             Dim kill1 = NextKill(UiThread.View(f, "出尾遗漏")), kill2 = NextKill(UiThread.View(f, "尾余遗漏"))
+                             tb.Rows.Add("2024072", "", "")
+                             Assert.Equal(NextKill(UiThread.View(f, "出尾遗漏")), kill1)
+                             Assert.Equal(NextKill(UiThread.View(f, "尾余遗漏")), kill2)
+                         Finally
+                             MyProject.Forms.Fm_main.Mprg = 0
+                         End Try
                      End Sub)
     End Sub
 End Class
