@@ -238,8 +238,8 @@ Partial Public Class Fm_data
                 Dim hmErYWei As Integer = 0
                 For j = 1 To Len(xrq) Step 3
                     hmErYWei = Val(Mid(xrq, j, 2))
-                    ' The finished gap is checked before KM overwrites it. Only gaps closed by a
-                    ' hit count, so a gap still open after the last row never raises the maximum.
+                    ' The finished gap is checked before KM overwrites it. A gap still open after
+                    ' the last row is taken after the loop.
                     If hmYYL(hmErYWei) >= hmYMax(hmErYWei) Then hmYMax(hmErYWei) = hmYYL(hmErYWei)
                     hmYYL(hmErYWei) = KM
                 Next
@@ -283,6 +283,9 @@ Partial Public Class Fm_data
             End If
         Next
 
+        For j = 1 To 33 '最后仍在遗漏的也计入历史最大遗漏
+            If hmYYL(j) >= hmYMax(j) Then hmYMax(j) = hmYYL(j)
+        Next
         For j = 0 To hmYMax.Length - 1 '删0
             ' Longest gaps above 154 are reported as 0.
             If hmYMax(j) > 154 Then hmYMax(j) = 0
@@ -575,6 +578,14 @@ Partial Public Class Fm_data
                 Bar.Value = z
             End If
 
+        Next
+        For k = 0 To 2 '最后仍在遗漏的也计入历史最大遗漏
+            If hmYWei0Qu0(k) >= hmYWei0Qu0YL(k) Then hmYWei0Qu0YL(k) = hmYWei0Qu0(k)
+            If hmYWei0Qu1(k) >= hmYWei0Qu1YL(k) Then hmYWei0Qu1YL(k) = hmYWei0Qu1(k)
+            If hmYWei0Qu2(k) >= hmYWei0Qu2YL(k) Then hmYWei0Qu2YL(k) = hmYWei0Qu2(k)
+            If hmYWei1Qu0(k) >= hmYWei1Qu0YL(k) Then hmYWei1Qu0YL(k) = hmYWei1Qu0(k)
+            If hmYWei1Qu1(k) >= hmYWei1Qu1YL(k) Then hmYWei1Qu1YL(k) = hmYWei1Qu1(k)
+            If hmYWei1Qu2(k) >= hmYWei1Qu2YL(k) Then hmYWei1Qu2YL(k) = hmYWei1Qu2(k)
         Next
 
         For i = 0 To Dgw_v.ColumnCount - 1 '加分析

@@ -269,6 +269,14 @@ Partial Public Class Fm_data
             End If
 
         Next
+        For s = 0 To 2 '最后仍在遗漏的也计入历史最大遗漏
+            If w1(s) >= wmax1(s) Then wmax1(s) = w1(s)
+            If w2(s) >= wmax2(s) Then wmax2(s) = w2(s)
+            If w3(s) >= wmax3(s) Then wmax3(s) = w3(s)
+            If w4(s) >= wmax4(s) Then wmax4(s) = w4(s)
+            If w5(s) >= wmax5(s) Then wmax5(s) = w5(s)
+            If w6(s) >= wmax6(s) Then wmax6(s) = w6(s)
+        Next
         '表格默认设置   
         For a = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -631,6 +639,9 @@ Partial Public Class Fm_data
 
         Next
 
+        For m = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If w(m) >= ywhi(m) Then ywhi(m) = w(m)
+        Next
         '保留最后一期形态
         i3 = ""
         ' This builds the exclusion for the next draw from the last listed draw, so at least one

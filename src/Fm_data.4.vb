@@ -240,9 +240,8 @@ Partial Public Class Fm_data
 
                 For b = 0 To 9                                                      '按号码遍历,统计号码遗漏次数
                     If ry_WeiZhi(b) = 1 Then                                    '该号码
-                        ' The maximum is recorded only when the digit reappears, just before its
-                        ' count resets. A miss still running at the end is therefore not in
-                        ' pws_hns_ex.
+                        ' The maximum is recorded when the digit reappears, just before its count
+                        ' resets; a miss still running at the end is taken after the loop.
                         If pws_hns(b) >= pws_hns_ex(b) Then pws_hns_ex(b) = pws_hns(b)    '保存号码最大遗漏
                         ' A match is the period's last digit or its partner from pws_GDHN.
                         If b = pws_pz Or b = pws_pz2 Then                       '期尾对码(正号,高低号)
@@ -358,6 +357,12 @@ Partial Public Class Fm_data
                 Bar.Value = gdh
             End If
 
+        Next
+        For b = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If pws_hns(b) >= pws_hns_ex(b) Then pws_hns_ex(b) = pws_hns(b)
+        Next
+        For b = 0 To 7
+            If pws_pzs(b) >= pws_pzs_ex(b) Then pws_pzs_ex(b) = pws_pzs(b)
         Next
         '开奖期杀遗漏
         pzzh = ""
@@ -666,6 +671,9 @@ Partial Public Class Fm_data
 
         Next
 
+        For b = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If pws_hns_his(b) >= pws_hns_his_ex(b) Then pws_hns_his_ex(b) = pws_hns_his(b)
+        Next
         '调整列排序与对齐
         For a = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable

@@ -208,6 +208,13 @@ Partial Public Class Fm_data
                 Bar.Value = Nbar1                                               '进度条设置值
             End If
         Next
+        For N = 0 To 6                                                      '最后仍在遗漏的也计入历史最大遗漏
+            If kh0(N) >= kh_max(N) Then kh_max(N) = kh0(N)
+            If zh0(N) >= zh_max(N) Then zh_max(N) = zh0(N)
+            If dx0(N) >= dx_max(N) Then dx_max(N) = dx0(N)
+            If ch0(N) >= ch_max(N) Then ch_max(N) = ch0(N)
+            If yu0(N) >= yu_max(N) Then yu_max(N) = yu0(N)
+        Next
         Bar.Value = 0
         Bar.Visible = False                                                 '设置进度条显示属性
         Dgw_v.Rows.Add("开奖期", "可模拟")                                    '增加最大遗漏、出现次数的行

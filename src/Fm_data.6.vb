@@ -17,7 +17,7 @@ Partial Public Class Fm_data
         ' something to compare against.
         Dim kjjg_1 As String = "01 02 03 04 05 06"
         ' Absence counts carried into the first processed row, one slot per category value 0 to 6;
-        ' they enter the longest-absence totals only once that category is hit.
+        ' they enter the longest-absence totals once that category is hit, or after the last row.
         Dim lcm_all() As Integer = {0, 0, 1, 0, 8, 19, 18}
         Dim qm_gw() As Integer = {38, 9, 0, 1, 7, 3, 99}
         Dim lfl_hz() As Integer = {0, 3, 0, 99, 16, 99, 99}
@@ -245,6 +245,13 @@ Partial Public Class Fm_data
                 End If
             End If
             If Bar_c Mod 100 = 0 Then qc2 += 1 : Bar.Value = qc2
+        Next
+        For j = 0 To 6 '最后仍在遗漏的也计入历史最大遗漏
+            If lcm_all(j) >= lzs_all(j) Then lzs_all(j) = lcm_all(j)
+            If qm_gw(j) >= lzs_gw(j) Then lzs_gw(j) = qm_gw(j)
+            If lfl_hz(j) >= lzs_hz(j) Then lzs_hz(j) = lfl_hz(j)
+            If lzs_pp(j) >= lzs_js_pp(j) Then lzs_js_pp(j) = lzs_pp(j)
+            If lzs_xw(j) >= lzs_js_xw(j) Then lzs_js_xw(j) = lzs_xw(j)
         Next
         '把遗漏最大时，超过154期的删除----------------------------------------------
         For j = 0 To 6

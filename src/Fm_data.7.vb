@@ -329,6 +329,9 @@ Partial Public Class Fm_data
                 Bar.Value = start_num
             End If
         Next
+        For j = 0 To wz_num_ZD.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
+            If wz_num_ZD(j) >= wz_num_ZR(j) Then wz_num_ZR(j) = wz_num_ZD(j)
+        Next
         For i = 0 To wz_num_ZR.Length - 1  '位置遗漏个数
             ' Longest gaps above 154 are reported as 0, matching the "○" cutoff in the rows.
             If wz_num_ZR(i) > 154 Then wz_num_ZR(i) = 0
@@ -464,6 +467,9 @@ Partial Public Class Fm_data
                 nlen = nlen + 1
                 Bar.Value = nlen
             End If
+        Next
+        For j = 0 To lh_zd.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
+            If lh_zd(j) >= lh_zr(j) Then lh_zr(j) = lh_zd(j)
         Next
         For i = 0 To lh_zr.Length - 1
             If lh_zr(i) > 154 Then lh_zr(i) = 0

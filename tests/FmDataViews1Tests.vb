@@ -13,6 +13,21 @@ Public Class FmDataViews1Tests
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Columns whose gap in the row of this period, still open after it, exceeds the "历史最大遗漏"
+    ''' row: " header:gap>longest". A longest gap above 154 shows as 0 and is skipped.
+    ''' </summary>
+    Private Shared Function GapsAboveLongest(ByVal g As DataGridView, ByVal period As String) As String
+        Dim s = "", most As DataGridViewRow = Nothing, gap, longest As Integer
+        For Each r As DataGridViewRow In g.Rows
+            If CStr(r.Cells(1).Value) = "历史最大遗漏" Then most = r
+        Next
+        For c = 2 To g.ColumnCount - 1
+            If Integer.TryParse(CStr(UiThread.RowOf(g, period).Cells(c).Value), gap) AndAlso Integer.TryParse(CStr(most.Cells(c).Value), longest) AndAlso gap > longest AndAlso longest > 0 Then s &= " " & g.Columns(c).HeaderText & ":" & gap & ">" & longest
+        Next
+        Return s
+    End Function
+
     ''' <summary>The kill digit shown for the next draw, column 5 of the "开奖期" row.</summary>
     Private Shared Function NextKill(ByVal g As DataGridView) As Object
         Return UiThread.RowOf(g, "开奖期").Cells(5).Value
@@ -54,6 +69,21 @@ Public Class FmDataViews1Tests
                          Assert.Equal("●", r.Cells(3 + 3).Value)
                          Assert.Equal(23, r.Cells(3 + 4).Value)
                          Assert.Equal(14, UiThread.RowOf(g, "2024069").Cells(3 + 3).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>历史最大遗漏 takes the gap still open after the last draw as well as those a hit closed.</summary>
+    <Fact>
+    Public Sub LongestGapsTakeTheGapStillOpen()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData(), s = ""
+                         For Each v In {"红球遗漏", "位号余数", "位尾余数", "尾余遗漏", "常规个数", "特殊个数", "区间分布"}
+                             Dim a = GapsAboveLongest(UiThread.View(f, v), "2024070")
+                             If a <> "" Then s &= v & a & "; "
+                         Next
+                         Assert.Equal("", s)
+                         ' 区间分布 1-5-0 not drawn since its starting gap of 17: open for 17 + 70 draws
+                         Assert.Equal(87, f.Dgw_v.Rows(f.Dgw_v.RowCount - 1).Cells(3 + 10).Value)
                      End Sub)
     End Sub
 
