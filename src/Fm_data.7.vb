@@ -254,9 +254,8 @@ Partial Public Class Fm_data
         ' the longest-gap figures begin from them.
         wz_num_ZD(0) = 1 : wz_num_ZD(1) = 0 : wz_num_ZD(2) = 17 : wz_num_ZD(3) = 1 : wz_num_ZD(4) = 2
         wz_num = 0 : nrow = 0 : start_num = 0 : num_g_tj = 0 : num_z_tj = 0 : num_lh_num = 0
-        ' This and the loop below read the main form's grid, not this form's Dgw_d.
-        For i = 0 To My.Forms.Fm_main.Dgw_d.RowCount - 1
-            If (Not (My.Forms.Fm_main.Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
+        For i = 0 To Dgw_d.RowCount - 1
+            If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
                 num_z_tj = num_z_tj + 1                                         '总期数
             End If
         Next
@@ -268,16 +267,16 @@ Partial Public Class Fm_data
         Else                                                            '起始期数50
             lh_cmb = Val(Cmb_d_q.Text)
         End If
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(My.Forms.Fm_main.Dgw_d.RowCount / 20)
-        For i = 0 To My.Forms.Fm_main.Dgw_d.RowCount - 1
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 20)
+        For i = 0 To Dgw_d.RowCount - 1
             num_lh_num += 1
             Dim num_d As String = "" : Dim num_d_q As String = ""
             wz_num = 0
-            If (Not (My.Forms.Fm_main.Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖  
+            If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖  
                 num_g_tj = num_g_tj + 1                                                '统计期数总期数
                 wz_num = 0
-                num_d = My.Forms.Fm_main.Dgw_d.Rows(i).Cells(0).Value
-                num_d_q = My.Forms.Fm_main.Dgw_d.Rows(i).Cells(1).Value '期数开奖号码
+                num_d = Dgw_d.Rows(i).Cells(0).Value
+                num_d_q = Dgw_d.Rows(i).Cells(1).Value '期数开奖号码
                 Dim lian_d(5) As Integer '开出号码
                 For j = 1 To num_d_q.Length Step 3
                     ' Start positions j = 1, 4, …, 16 map to indexes 0 to 5; for example, j = 7

@@ -117,4 +117,18 @@ Public Class FmDataViews1Tests
                          End Try
                      End Sub)
     End Sub
+
+    ''' <summary>连号位置 reads the draws in their order while the main window's grid is sorted newest first.</summary>
+    <Fact>
+    Public Sub LinkSeatWithTheMainGridSorted()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Dim seen = Function() String.Join(",", UiThread.RowOf(UiThread.View(f, "连号位置"), "2024070").Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
+                         Dim gaps = seen()
+                         MyProject.Forms.Fm_main.Dgw_d.Sort(MyProject.Forms.Fm_main.Dgw_d.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                         UiThread.View(f, "区间分布")
+                         Assert.NotNull(UiThread.RowOf(UiThread.View(f, "连号位置"), "2024070"))
+                         Assert.Equal(gaps, seen())
+                     End Sub)
+    End Sub
 End Class
