@@ -269,6 +269,14 @@ Partial Public Class Fm_data
             End If
 
         Next
+        For s = 0 To 2 '最后仍在遗漏的也计入历史最大遗漏
+            If w1(s) >= wmax1(s) Then wmax1(s) = w1(s)
+            If w2(s) >= wmax2(s) Then wmax2(s) = w2(s)
+            If w3(s) >= wmax3(s) Then wmax3(s) = w3(s)
+            If w4(s) >= wmax4(s) Then wmax4(s) = w4(s)
+            If w5(s) >= wmax5(s) Then wmax5(s) = w5(s)
+            If w6(s) >= wmax6(s) Then wmax6(s) = w6(s)
+        Next
         '表格默认设置   
         For a = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -631,10 +639,16 @@ Partial Public Class Fm_data
 
         Next
 
+        For m = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If w(m) >= ywhi(m) Then ywhi(m) = w(m)
+        Next
         '保留最后一期形态
         i3 = ""
         ' This builds the exclusion for the next draw from the last listed draw, so at least one
-        ' listed row is needed. ch_ma keeps its value from the last loop pass.
+        ' listed row is needed. ch_ma keeps its value from the last loop pass, built for the grid's
+        ' last row (cs is now RowCount); when that row is drawn, the next draw takes it from the
+        ' three latest draws, joined as in the loop.
+        If cs > 2 AndAlso Dgw_d.Rows(cs - 1).Cells(1).Value.ToString <> Nothing Then ch_ma = KFun.F_StrN(Dgw_d.Rows(cs - 1).Cells(1).Value.ToString & Dgw_d.Rows(cs - 3).Cells(1).Value.ToString & Dgw_d.Rows(cs - 2).Cells(1).Value.ToString)
         cdr = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(1).Value.ToString
         cac = F_JH_cuwei(ch_ma)
         i = 0

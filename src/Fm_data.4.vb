@@ -240,9 +240,8 @@ Partial Public Class Fm_data
 
                 For b = 0 To 9                                                      '按号码遍历,统计号码遗漏次数
                     If ry_WeiZhi(b) = 1 Then                                    '该号码
-                        ' The maximum is recorded only when the digit reappears, just before its
-                        ' count resets. A miss still running at the end is therefore not in
-                        ' pws_hns_ex.
+                        ' The maximum is recorded when the digit reappears, just before its count
+                        ' resets; a miss still running at the end is taken after the loop.
                         If pws_hns(b) >= pws_hns_ex(b) Then pws_hns_ex(b) = pws_hns(b)    '保存号码最大遗漏
                         ' A match is the period's last digit or its partner from pws_GDHN.
                         If b = pws_pz Or b = pws_pz2 Then                       '期尾对码(正号,高低号)
@@ -359,10 +358,19 @@ Partial Public Class Fm_data
             End If
 
         Next
+        For b = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If pws_hns(b) >= pws_hns_ex(b) Then pws_hns_ex(b) = pws_hns(b)
+        Next
+        For b = 0 To 7
+            If pws_pzs(b) >= pws_pzs_ex(b) Then pws_pzs_ex(b) = pws_pzs(b)
+        Next
         '开奖期杀遗漏
         pzzh = ""
         ' Uses the last displayed row's draw and the sString left from the final loop pass, so at
-        ' least one row must have been displayed.
+        ' least one row must have been displayed. That sString was built for the grid's last row (a
+        ' is now RowCount); when that row is drawn, the next draw takes it from the three latest
+        ' draws, joined as in the loop.
+        If a > 2 AndAlso Dgw_d.Rows(a - 1).Cells(1).Value.ToString <> "" Then sString = KFun.F_StrN(Dgw_d.Rows(a - 1).Cells(1).Value.ToString + Dgw_d.Rows(a - 3).Cells(1).Value.ToString + Dgw_d.Rows(a - 2).Cells(1).Value.ToString)
         pzdm = Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(1).Value.ToString    '开奖期号码
         sString2 = F_JH_cuwei(sString)
         pz = 0
@@ -663,6 +671,9 @@ Partial Public Class Fm_data
 
         Next
 
+        For b = 0 To 9 '最后仍在遗漏的也计入历史最大遗漏
+            If pws_hns_his(b) >= pws_hns_his_ex(b) Then pws_hns_his_ex(b) = pws_hns_his(b)
+        Next
         '调整列排序与对齐
         For a = 0 To Dgw_v.ColumnCount - 1
             Dgw_v.Columns(a).SortMode = DataGridViewColumnSortMode.NotSortable

@@ -1,3 +1,5 @@
+Imports zalvizo.My
+
 ''' <summary>
 ''' Views of Fm_data.vb and Fm_data.2-7.vb on the sample draws of zalvizo.mdb (2024001 to 2024070
 ''' drawn, 2024071 pending), opened through the tree as a user selects them.
@@ -9,6 +11,26 @@ Public Class FmDataViews1Tests
             If CStr(r.Cells(1).Value) = "开出统计" Then Return g.Rows(r.Index + 1 + k)
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Columns whose gap in the row of this period, still open after it, exceeds the "历史最大遗漏"
+    ''' row: " header:gap>longest". A longest gap above 154 shows as 0 and is skipped.
+    ''' </summary>
+    Private Shared Function GapsAboveLongest(ByVal g As DataGridView, ByVal period As String) As String
+        Dim s = "", most As DataGridViewRow = Nothing, gap, longest As Integer
+        For Each r As DataGridViewRow In g.Rows
+            If CStr(r.Cells(1).Value) = "历史最大遗漏" Then most = r
+        Next
+        For c = 2 To g.ColumnCount - 1
+            If Integer.TryParse(CStr(UiThread.RowOf(g, period).Cells(c).Value), gap) AndAlso Integer.TryParse(CStr(most.Cells(c).Value), longest) AndAlso gap > longest AndAlso longest > 0 Then s &= " " & g.Columns(c).HeaderText & ":" & gap & ">" & longest
+        Next
+        Return s
+    End Function
+
+    ''' <summary>The kill digit shown for the next draw, column 5 of the "开奖期" row.</summary>
+    Private Shared Function NextKill(ByVal g As DataGridView) As Object
+        Return UiThread.RowOf(g, "开奖期").Cells(5).Value
     End Function
 
     ''' <summary>
@@ -49,6 +71,66 @@ Public Class FmDataViews1Tests
                          Assert.Equal(14, UiThread.RowOf(g, "2024069").Cells(3 + 3).Value)
                          '历史最大遗漏 of AC 4 takes its gap still open at 2024070
                          Assert.Equal(23, g.Rows(g.RowCount - 1).Cells(3 + 4).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>历史最大遗漏 takes the gap still open after the last draw as well as those a hit closed.</summary>
+    <Fact>
+    Public Sub LongestGapsTakeTheGapStillOpen()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData(), s = ""
+                         For Each v In {"红球遗漏", "位号余数", "位尾余数", "尾余遗漏", "常规个数", "特殊个数", "区间分布"}
+                             Dim a = GapsAboveLongest(UiThread.View(f, v), "2024070")
+                             If a <> "" Then s &= v & a & "; "
+                         Next
+                         Assert.Equal("", s)
+                         ' 区间分布 1-5-0 not drawn since its starting gap of 17: open for 17 + 70 draws
+                         Assert.Equal(87, f.Dgw_v.Rows(f.Dgw_v.RowCount - 1).Cells(3 + 10).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 2024071 drawn as a user enters it (02 07 11 19 25 32 + 05), so no period is pending.
+    ''' 冷热温号 counts 2024071 (cold 25, warm 02 07 11 32, hot 19) among 50 draws. The kill digits
+    ''' for the next draw (出尾遗漏 as shown when Mprg is not 0, and 尾余遗漏) come from the latest
+    ''' draws, the same as once 2024072 is added.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryPeriodDrawn()
+        UiThread.Run(Sub()
+                         Try
+                             UiThread.StartProgram()
+                             MyProject.Forms.Fm_main.Mprg = 1
+                             Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
+                             tb.Rows(70)(1) = "02 07 11 19 25 32" : tb.Rows(70)(2) = "05"
+                             MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                             UiThread.Pump(100)
+                             Dim f = MyProject.Forms.Fm_data
+                             Dim g = UiThread.View(f, "冷热温号")
+                             Dim r = UiThread.RowOf(g, "2024071")
+                             Assert.Equal(New Object() {1, 4, 1}, {r.Cells(3).Value, r.Cells(5).Value, r.Cells(7).Value})
+                             Assert.Equal(50, UiThread.RowOf(g, "统计期").Cells(1).Value)
+                             Dim kill1 = NextKill(UiThread.View(f, "出尾遗漏")), kill2 = NextKill(UiThread.View(f, "尾余遗漏"))
+                             tb.Rows.Add("2024072", "", "")
+                             Assert.Equal(NextKill(UiThread.View(f, "出尾遗漏")), kill1)
+                             Assert.Equal(NextKill(UiThread.View(f, "尾余遗漏")), kill2)
+                         Finally
+                             MyProject.Forms.Fm_main.Mprg = 0
+                         End Try
+                     End Sub)
+    End Sub
+
+    ''' <summary>连号位置 reads the draws in their order while the main window's grid is sorted newest first.</summary>
+    <Fact>
+    Public Sub LinkSeatWithTheMainGridSorted()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Dim seen = Function() String.Join(",", UiThread.RowOf(UiThread.View(f, "连号位置"), "2024070").Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))
+                         Dim gaps = seen()
+                         MyProject.Forms.Fm_main.Dgw_d.Sort(MyProject.Forms.Fm_main.Dgw_d.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                         UiThread.View(f, "区间分布")
+                         Assert.NotNull(UiThread.RowOf(UiThread.View(f, "连号位置"), "2024070"))
+                         Assert.Equal(gaps, seen())
                      End Sub)
     End Sub
 End Class
