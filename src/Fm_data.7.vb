@@ -267,7 +267,7 @@ Partial Public Class Fm_data
         Else                                                            '起始期数50
             lh_cmb = Val(Cmb_d_q.Text)
         End If
-        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 20)
+        Bar.Value = 0 : Bar.Visible = True : Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
         For i = 0 To Dgw_d.RowCount - 1
             num_lh_num += 1
             Dim num_d As String = "" : Dim num_d_q As String = ""
