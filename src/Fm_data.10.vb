@@ -122,8 +122,8 @@ Partial Public Class Fm_data
                 Next
                 For p_g = 0 To weishu_d.Length - 1
                     If weishu_d(p_g) <> 0 Then
-                        ' The longest gap is recorded only when the segment hits again, so a gap
-                        ' still running after the last draw never enters yue_l_max.
+                        ' The longest gap is recorded when the segment hits again; a gap still
+                        ' running after the last draw enters yue_l_max after the loop.
                         If hao_yu_d(p_g) >= yue_l_max(p_g) Then yue_l_max(p_g) = hao_yu_d(p_g)
                         hao_yu_d(p_g) = KM
                     End If
@@ -162,6 +162,9 @@ Partial Public Class Fm_data
                 i_jrk = i_jrk + 1
                 Bar.Value = i_jrk
             End If
+        Next
+        For p_g = 0 To hao_yu_d.Length - 1 '未断的遗漏
+            If hao_yu_d(p_g) >= yue_l_max(p_g) Then yue_l_max(p_g) = hao_yu_d(p_g)
         Next
         Bar.Value = 0
         Bar.Visible = False
@@ -356,6 +359,9 @@ Partial Public Class Fm_data
                 Bar.Value = i_jrk
             End If
         Next
+        For j = 0 To zu_ey.Length - 1 '未断的遗漏
+            If zu_ey(j) >= zu_yl_max(j) Then zu_yl_max(j) = zu_ey(j)
+        Next
         For i = 0 To Dgw_v.RowCount - 1
             For j = 3 To Dgw_v.ColumnCount - 1
                 ' Only draw rows exist at this point, so the summary rows added later are left
@@ -519,6 +525,9 @@ Partial Public Class Fm_data
                 i_jrk = i_jrk + 1
                 Bar.Value = i_jrk
             End If
+        Next
+        For j = 0 To yu_lou_z.Length - 1 '未断的遗漏
+            If yu_lou_z(j) >= zu_yl(j) Then zu_yl(j) = yu_lou_z(j)
         Next
         For i = 0 To Dgw_v.RowCount - 1
             For j = 3 To Dgw_v.ColumnCount - 1

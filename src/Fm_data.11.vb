@@ -26,7 +26,7 @@ Partial Public Class Fm_data
         ElseIf s = 4 Then
             M_sj = "综合复杂指数"
         End If
-        ' yl is the current gap per slot, yls the longest closed gap, and M_yl the hits inside the
+        ' yl is the current gap per slot, yls the longest gap, and M_yl the hits inside the
         ' shown window. There are only slots 0 to 4, so the index functions must return 0 to 4 or
         ' yl(ii) throws.
         Dim yl(4) As Integer, yls(4) As Integer, M_yl(4) As Integer
@@ -107,7 +107,7 @@ Partial Public Class Fm_data
                     ii = KFun.F_Acss(q_k, kjh)
                 End If
                 ' The maximum is taken before the reset, so it is the gap this hit closes. A gap
-                ' still open at the end of the history never reaches yls.
+                ' still open at the end of the history reaches yls after the loop.
                 If yl(ii) >= yls(ii) Then '存储最大历史遗漏
                     yls(ii) = yl(ii)
                 End If
@@ -144,6 +144,9 @@ Partial Public Class Fm_data
                 pb = pb + 1 : Me.Bar.Value = pb
             End If
         Next i
+        For j = 0 To yl.Length - 1 '未断的遗漏
+            If yl(j) >= yls(j) Then yls(j) = yl(j)
+        Next
 
         For i = 0 To Dgw_v.RowCount - 1 '0变色
             For j = 3 To Dgw_v.ColumnCount - 1
@@ -325,6 +328,14 @@ Partial Public Class Fm_data
                 pb = pb + 1 : Me.Bar.Value = pb
             End If
         Next i
+        For j = 0 To 4 '未断的遗漏
+            If q_j(j) >= M_j(j) Then M_j(j) = q_j(j)
+            If q_m(j) >= M_m(j) Then M_m(j) = q_m(j)
+            If q_h(j) >= M_h(j) Then M_h(j) = q_h(j)
+            If q_t(j) >= M_t(j) Then M_t(j) = q_t(j)
+            If q_s(j) >= M_s(j) Then M_s(j) = q_s(j)
+            If q_Y(j) >= M_Y(j) Then M_Y(j) = q_Y(j)
+        Next
         For i = 0 To 4 '历史最大遗漏
             If M_j(i) > 154 Then M_j(i) = 0
             If M_m(i) > 154 Then M_m(i) = 0

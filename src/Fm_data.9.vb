@@ -104,8 +104,9 @@ Partial Public Class Fm_data
 
                 nW_xiangling = KFun.F_slant(Kaijiang_s, HongLast, 1) '偏度确定属于第几
 
-                ' The old gap is saved as the maximum before it is reset, and only when this value
-                ' hits. Example: gap 12 with nXl 9 makes nXl 12.
+                ' The old gap is saved as the maximum before it is reset, when this value hits;
+                ' gaps still open after the last draw are taken after the loop. Example: gap 12
+                ' with nXl 9 makes nXl 12.
                 If nJG(nW_xiangling) >= nXl(nW_xiangling) Then nXl(nW_xiangling) = nJG(nW_xiangling)
                 nJG(nW_xiangling) = KM
 
@@ -143,6 +144,9 @@ Partial Public Class Fm_data
                 nBar_L = nBar_L + 1
                 Bar.Value = nBar_L
             End If
+        Next
+        For j = 0 To nJG.Length - 1 '未断的遗漏
+            If nJG(j) >= nXl(j) Then nXl(j) = nJG(j)
         Next
 
         '-----------------------------
@@ -298,6 +302,9 @@ Partial Public Class Fm_data
             End If
 
         Next
+        For j = 0 To nJG.Length - 1 '未断的遗漏
+            If nJG(j) >= nXl(j) Then nXl(j) = nJG(j)
+        Next
 
 
         '-----------------------------
@@ -416,8 +423,8 @@ Partial Public Class Fm_data
         End If
 
         Bar.Value = 0 : Bar.Visible = True
-        ' The bar steps every 100 rows, so a maximum of rows / 20 is never exceeded.
-        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 20)
+        ' The bar steps once per 100 rows. Example: 250 rows give maximum 3 and the bar reaches 2.
+        Bar.Maximum = Int(Fm_main.Dgw_d.RowCount / 100) + 1
 
         '全部期数
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
@@ -472,6 +479,9 @@ Partial Public Class Fm_data
                 Bar.Value = nHaoma_L
             End If
 
+        Next
+        For j = 0 To nFenzu_YL.Length - 1 '未断的遗漏
+            If nFenzu_YL(j) >= nJG_max_ssq(j) Then nJG_max_ssq(j) = nFenzu_YL(j)
         Next
 
         '-----------------------------
