@@ -17,7 +17,7 @@ Partial Class Fm_data
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    '控件 TVW, Dgw_v, Dgw_d, Cmb_d_q, lb_wn_data (Fm_data.vb) 与 Bar (Fm_data.2.vb) 在别处声明, 在此创建
+    '控件 TVW, Dgw_v, Dgw_d, Cmb_d_q, lb_wn_data (Fm_data.vb) 与 Bar (Fm_data.RedGaps.vb) 在别处声明, 在此创建
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.TVW = New System.Windows.Forms.TreeView()
