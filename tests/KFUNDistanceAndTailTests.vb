@@ -1,7 +1,7 @@
 Option Compare Text
 
-'KFUN 第三组函数 (KFUN.3.vb) 的测试, 按 Fm_data 各视图的调用方式调用。
-Public Class KFUNBTests
+'KFUN 的散度、偏度、对称、间距、尾组、邻号、重号与胆码函数的测试, 按 Fm_data 各视图的调用方式调用。
+Public Class KFUNDistanceAndTailTests
     Private ReadOnly K As New KFUN
     Private Const D As String = "03 07 12 19 25 33"   '相邻差 4 5 7 6 8, 尾数 3 7 2 9 5 3
 

@@ -1,10 +1,10 @@
 Imports zalvizo.My
 
 ''' <summary>
-''' Views of Fm_data.vb and Fm_data.2-7.vb on the sample draws of zalvizo.mdb (2024001 to 2024070
+''' The red trend views (红球走势图) on the sample draws of zalvizo.mdb (2024001 to 2024070
 ''' drawn, 2024071 pending), opened through the tree as a user selects them.
 ''' </summary>
-Public Class FmDataViews1Tests
+Public Class RedTrendViewTests
     ''' <summary>The row under "开出统计" that holds count k of the cold (column 2), warm (4) and hot (6) lists.</summary>
     Private Shared Function CountRow(ByVal g As DataGridView, ByVal k As Integer) As DataGridViewRow
         For Each r As DataGridViewRow In g.Rows
@@ -37,7 +37,7 @@ Public Class FmDataViews1Tests
     ''' 冷热温号: how many draws had k cold, warm and hot reds, as a share of the draws counted.
     ''' Last 50: the pending 2024071 is shown but not counted, so the shares are of 50 draws.
     ''' 全部: 2024001-006 have no six draws before them and no split, so they are not counted
-    ''' (64 draws); they used to add a false 0 to each list.
+    ''' (64 draws).
     ''' </summary>
     <Fact>
     Public Sub ColdWarmHotShares()
@@ -57,7 +57,7 @@ Public Class FmDataViews1Tests
     End Sub
 
     ''' <summary>
-    ''' AC值 (a trend view counting gaps with the marker KM of Fm_data.2): only the drawn value is
+    ''' AC值 (a trend view counting gaps with the marker KM of Fm_data.RedGaps): only the drawn value is
     ''' marked; every other counter goes on growing. 2024069 has AC 8, 2024070 AC 3.
     ''' </summary>
     <Fact>
@@ -131,6 +131,29 @@ Public Class FmDataViews1Tests
                          UiThread.View(f, "区间分布")
                          Assert.NotNull(UiThread.RowOf(UiThread.View(f, "连号位置"), "2024070"))
                          Assert.Equal(gaps, seen())
+                     End Sub)
+    End Sub
+
+    ''' <summary>Opens the view and gives column c of row 2024070 (the gap open after it) and of the last row (历史最大遗漏).</summary>
+    Private Shared Function Gaps(ByVal f As zalvizo.Fm_data, ByVal text As String, ByVal c As Integer) As String
+        Dim g = UiThread.View(f, text)
+        Return UiThread.RowOf(g, "2024070").Cells(c).Value & "/" & g.Rows(g.RowCount - 1).Cells(c).Value
+    End Function
+
+    ''' <summary>
+    ''' 历史最大遗漏 takes the gap still open after the last draw, also for a value never drawn at all.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenGapsCountInTheLongestGaps()
+        UiThread.Run(Sub()
+                         Dim f = UiThread.OpenData()
+                         Assert.Equal("96/96", Gaps(f, "偏度", 3 + 16))
+                         Assert.Equal("68/68", Gaps(f, "跨度", 16 - 2))
+                         Assert.Equal("19/19", Gaps(f, "开奖合", 3 + 6))
+                         Assert.Equal("99/99", Gaps(f, "3/4位差", 2 + 14))
+                         Assert.Equal("70/70", Gaps(f, "对称指数", 3 + 3))
+                         '五行: 金 of the second number
+                         Assert.Equal("19/19", Gaps(f, "五行", 8))
                      End Sub)
     End Sub
 End Class

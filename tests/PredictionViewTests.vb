@@ -1,10 +1,10 @@
 Imports zalvizo.My
 
 ''' <summary>
-''' Views of Fm_data.21-28 and fm_data.32 on the sample draws of zalvizo.mdb (2024001 to 2024070
+''' The prediction views (预测) on the sample draws of zalvizo.mdb (2024001 to 2024070
 ''' drawn, 2024071 pending), opened through the tree as a user selects them.
 ''' </summary>
-Public Class FmDataViews4Tests
+Public Class PredictionViewTests
     ''' <summary>
     ''' 热出预测验证 (shown when Mprg is not 0): the last column 个数 holds how many of the draw's
     ''' reds are among its seven hot numbers, and the 0】-6】 breakdown counts the 46 checked draws
@@ -88,31 +88,21 @@ Public Class FmDataViews4Tests
     End Sub
 
     ''' <summary>
-    ''' The longest gaps and streaks of the blue views count the ones still running at the last
-    ''' draw. With 06 drawn in 2024061 (for 16) and 2024070 (for 07), group A (04 08 12 16) last
-    ''' comes in 2024060 and 火 (tails 2 and 7) in 2024050.
+    ''' 红4胆(实验项) over "10期" checks 2024061 to 2024066: a run still open at 2024066 counts
+    ''' towards 最大连错/最大连对 (banker 1 hits 065 and 066; banker 3 misses 064 and 066, with no
+    ''' banker 3 on 065; banker 4 misses 066 only).
     ''' </summary>
     <Fact>
-    Public Sub LongestGapsTakeTheGapStillRunning()
+    Public Sub BankerRunsCountTheOpenRun()
         UiThread.Run(Sub()
-                         UiThread.StartProgram()
-                         Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
-                         tb.Rows(60)(2) = "06" : tb.Rows(69)(2) = "06"
-                         MyProject.Forms.Fm_main.Tsb_data.PerformClick()
-                         UiThread.Pump(100)
-                         Dim f = MyProject.Forms.Fm_data
-                         ' 历史最大遗漏 of A and of 火
-                         Dim g = UiThread.OpenView(f, "蓝球分组")
-                         Assert.Equal(10, CInt(g.Rows(g.RowCount - 1).Cells(4).Value))
-                         g = UiThread.OpenView(f, "蓝球五行")
-                         Assert.Equal(20, CInt(g.Rows(g.RowCount - 1).Cells(7).Value))
-                         ' 最大遗漏 and 最大连出 are at least 当前遗漏 and 当前连出 (02 has 35 and 03 70 now)
-                         For Each v In {"蓝球次数", "蓝尾次数", "分组统计"}
-                             For Each r As DataGridViewRow In UiThread.OpenView(f, v).Rows
-                                 Assert.True(CInt(r.Cells(2).Value) >= CInt(r.Cells(3).Value), v & r.Index)
-                                 Assert.True(CInt(r.Cells(4).Value) >= CInt(r.Cells(5).Value), v & r.Index)
-                             Next
-                         Next
+                         Dim f = UiThread.OpenData()
+                         f.Cmb_d_q.SelectedItem = "10期"
+                         Dim g = UiThread.OpenView(f, "红4胆(实验项)")
+                         Dim s = UiThread.RowOf(g, "统计期数").Index
+                         Assert.Equal(6, g.Rows(s).Cells(1).Value)
+                         Dim cols = {3, 5, 7, 9}
+                         Assert.Equal({"2", "4", "2", "1"}, cols.Select(Function(c) CStr(g.Rows(s + 4).Cells(c).Value)).ToArray())
+                         Assert.Equal({"2", "1", "3", "0"}, cols.Select(Function(c) CStr(g.Rows(s + 5).Cells(c).Value)).ToArray())
                      End Sub)
     End Sub
 

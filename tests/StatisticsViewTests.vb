@@ -1,8 +1,10 @@
+Imports zalvizo.My
+
 ''' <summary>
-''' Views of Fm_data.15 to .20 and .29 on the sample draws of zalvizo.mdb, opened through the tree
-''' as a user selects them.
+''' The statistics tables (红球统计表, 蓝球统计表) and the gap tables beside them on the sample draws of
+''' zalvizo.mdb, opened through the tree as a user selects them.
 ''' </summary>
-Public Class FmDataViews3Tests
+Public Class StatisticsViewTests
     Private Shared Function Cells(ByVal g As DataGridView, ByVal period As String, ByVal c0 As Integer, ByVal c1 As Integer) As Object()
         Dim r = UiThread.RowOf(g, period)
         If r Is Nothing Then Return Nothing
@@ -49,25 +51,6 @@ Public Class FmDataViews3Tests
     End Sub
 
     ''' <summary>
-    ''' 红4胆(实验项) over "10期" checks 2024061 to 2024066: a run still open at 2024066 counts
-    ''' towards 最大连错/最大连对 (banker 1 hits 065 and 066; banker 3 misses 064 and 066, with no
-    ''' banker 3 on 065; banker 4 misses 066 only).
-    ''' </summary>
-    <Fact>
-    Public Sub BankerRunsCountTheOpenRun()
-        UiThread.Run(Sub()
-                         Dim f = UiThread.OpenData()
-                         f.Cmb_d_q.SelectedItem = "10期"
-                         Dim g = UiThread.OpenView(f, "红4胆(实验项)")
-                         Dim s = UiThread.RowOf(g, "统计期数").Index
-                         Assert.Equal(6, g.Rows(s).Cells(1).Value)
-                         Dim cols = {3, 5, 7, 9}
-                         Assert.Equal({"2", "4", "2", "1"}, cols.Select(Function(c) CStr(g.Rows(s + 4).Cells(c).Value)).ToArray())
-                         Assert.Equal({"2", "1", "3", "0"}, cols.Select(Function(c) CStr(g.Rows(s + 5).Cells(c).Value)).ToArray())
-                     End Sub)
-    End Sub
-
-    ''' <summary>
     ''' 最大遗漏 / 历史最大遗漏 take a gap still open after 2024070: 红球合 tail 5 was last drawn 30
     ''' draws ago, its longest gap before being 28; blue 03 is never drawn (78 draws with its
     ''' starting gap), blue tail 2 last came in 2024046 (blue 12, 24 draws ago).
@@ -83,6 +66,35 @@ Public Class FmDataViews3Tests
                          g = UiThread.OpenView(f, "蓝尾遗漏")
                          Assert.Equal("历史最大遗漏", g.Rows(g.RowCount - 1).Cells(1).Value)
                          Assert.Equal(24, g.Rows(g.RowCount - 1).Cells(6).Value)
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The longest gaps and streaks of the blue views count the ones still running at the last
+    ''' draw. With 06 drawn in 2024061 (for 16) and 2024070 (for 07), group A (04 08 12 16) last
+    ''' comes in 2024060 and 火 (tails 2 and 7) in 2024050.
+    ''' </summary>
+    <Fact>
+    Public Sub LongestGapsTakeTheGapStillRunning()
+        UiThread.Run(Sub()
+                         UiThread.StartProgram()
+                         Dim tb = MyProject.Forms.Fm_start.ZalvizoDataSet.tb
+                         tb.Rows(60)(2) = "06" : tb.Rows(69)(2) = "06"
+                         MyProject.Forms.Fm_main.Tsb_data.PerformClick()
+                         UiThread.Pump(100)
+                         Dim f = MyProject.Forms.Fm_data
+                         ' 历史最大遗漏 of A and of 火
+                         Dim g = UiThread.OpenView(f, "蓝球分组")
+                         Assert.Equal(10, CInt(g.Rows(g.RowCount - 1).Cells(4).Value))
+                         g = UiThread.OpenView(f, "蓝球五行")
+                         Assert.Equal(20, CInt(g.Rows(g.RowCount - 1).Cells(7).Value))
+                         ' 最大遗漏 and 最大连出 are at least 当前遗漏 and 当前连出 (02 has 35 and 03 70 now)
+                         For Each v In {"蓝球次数", "蓝尾次数", "分组统计"}
+                             For Each r As DataGridViewRow In UiThread.OpenView(f, v).Rows
+                                 Assert.True(CInt(r.Cells(2).Value) >= CInt(r.Cells(3).Value), v & r.Index)
+                                 Assert.True(CInt(r.Cells(4).Value) >= CInt(r.Cells(5).Value), v & r.Index)
+                             Next
+                         Next
                      End Sub)
     End Sub
 End Class

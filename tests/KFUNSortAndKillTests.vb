@@ -1,7 +1,7 @@
 Option Compare Text
 
-''' <summary>KFUN 第三组函数 (KFUN.4.vb), 按 Fm_data 各视图的调用方式检验。</summary>
-Public Class KFUNCTests
+''' <summary>KFUN 的排序、去重、杀号与质合函数, 按 Fm_data 各视图的调用方式检验。</summary>
+Public Class KFUNSortAndKillTests
     Private ReadOnly K As New KFUN
 
     <Fact>

@@ -1,7 +1,7 @@
 Option Compare Text
 
-''' <summary>KFUN 第一组函数 (KFUN.2.vb), 按 Fm_data 各视图的调用方式检验; 期望值均为手算。</summary>
-Public Class KFUNATests
+''' <summary>KFUN 的 AC值、跨度、区间、号段、五行、连号与各类指数函数, 按 Fm_data 各视图的调用方式检验; 期望值均为手算。</summary>
+Public Class KFUNIndexTests
     Private ReadOnly K As New KFUN
     Private Const A As String = "03 07 12 19 25 33"
 
