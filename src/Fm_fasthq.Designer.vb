@@ -36,10 +36,10 @@ Partial Class Fm_fasthq
         Me.Btn_04 = New System.Windows.Forms.Button()
         Me.Btn_06 = New System.Windows.Forms.Button()
         Me.Btn_09 = New System.Windows.Forms.Button()
-        Me.Button4 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Btn_16 = New System.Windows.Forms.Button()
+        Me.Btn_15 = New System.Windows.Forms.Button()
+        Me.Btn_14 = New System.Windows.Forms.Button()
+        Me.Btn_13 = New System.Windows.Forms.Button()
         Me.Btn_10 = New System.Windows.Forms.Button()
         Me.Btn_08 = New System.Windows.Forms.Button()
         Me.Btn_07 = New System.Windows.Forms.Button()
@@ -101,10 +101,10 @@ Partial Class Fm_fasthq
         Me.Gbx_02.Controls.Add(Me.Btn_04)
         Me.Gbx_02.Controls.Add(Me.Btn_06)
         Me.Gbx_02.Controls.Add(Me.Btn_09)
-        Me.Gbx_02.Controls.Add(Me.Button4)
-        Me.Gbx_02.Controls.Add(Me.Button3)
-        Me.Gbx_02.Controls.Add(Me.Button2)
-        Me.Gbx_02.Controls.Add(Me.Button1)
+        Me.Gbx_02.Controls.Add(Me.Btn_16)
+        Me.Gbx_02.Controls.Add(Me.Btn_15)
+        Me.Gbx_02.Controls.Add(Me.Btn_14)
+        Me.Gbx_02.Controls.Add(Me.Btn_13)
         Me.Gbx_02.Controls.Add(Me.Btn_10)
         Me.Gbx_02.Controls.Add(Me.Btn_08)
         Me.Gbx_02.Controls.Add(Me.Btn_07)
@@ -237,53 +237,53 @@ Partial Class Fm_fasthq
         Me.Btn_09.Text = "09"
         Me.Btn_09.UseVisualStyleBackColor = False
         '
-        'Button4
+        'Btn_16
         '
-        Me.Button4.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.Button4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button4.ForeColor = System.Drawing.Color.Black
-        Me.Button4.Location = New System.Drawing.Point(164, 49)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(25, 25)
-        Me.Button4.TabIndex = 520
-        Me.Button4.Text = "16"
-        Me.Button4.UseVisualStyleBackColor = False
+        Me.Btn_16.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Btn_16.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Btn_16.ForeColor = System.Drawing.Color.Black
+        Me.Btn_16.Location = New System.Drawing.Point(164, 49)
+        Me.Btn_16.Name = "Btn_16"
+        Me.Btn_16.Size = New System.Drawing.Size(25, 25)
+        Me.Btn_16.TabIndex = 520
+        Me.Btn_16.Text = "16"
+        Me.Btn_16.UseVisualStyleBackColor = False
         '
-        'Button3
+        'Btn_15
         '
-        Me.Button3.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button3.ForeColor = System.Drawing.Color.Black
-        Me.Button3.Location = New System.Drawing.Point(134, 49)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(25, 25)
-        Me.Button3.TabIndex = 520
-        Me.Button3.Text = "15"
-        Me.Button3.UseVisualStyleBackColor = False
+        Me.Btn_15.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Btn_15.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Btn_15.ForeColor = System.Drawing.Color.Black
+        Me.Btn_15.Location = New System.Drawing.Point(134, 49)
+        Me.Btn_15.Name = "Btn_15"
+        Me.Btn_15.Size = New System.Drawing.Size(25, 25)
+        Me.Btn_15.TabIndex = 520
+        Me.Btn_15.Text = "15"
+        Me.Btn_15.UseVisualStyleBackColor = False
         '
-        'Button2
+        'Btn_14
         '
-        Me.Button2.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button2.ForeColor = System.Drawing.Color.Black
-        Me.Button2.Location = New System.Drawing.Point(104, 49)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(25, 25)
-        Me.Button2.TabIndex = 520
-        Me.Button2.Text = "14"
-        Me.Button2.UseVisualStyleBackColor = False
+        Me.Btn_14.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Btn_14.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Btn_14.ForeColor = System.Drawing.Color.Black
+        Me.Btn_14.Location = New System.Drawing.Point(104, 49)
+        Me.Btn_14.Name = "Btn_14"
+        Me.Btn_14.Size = New System.Drawing.Size(25, 25)
+        Me.Btn_14.TabIndex = 520
+        Me.Btn_14.Text = "14"
+        Me.Btn_14.UseVisualStyleBackColor = False
         '
-        'Button1
+        'Btn_13
         '
-        Me.Button1.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button1.ForeColor = System.Drawing.Color.Black
-        Me.Button1.Location = New System.Drawing.Point(74, 49)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(25, 25)
-        Me.Button1.TabIndex = 520
-        Me.Button1.Text = "13"
-        Me.Button1.UseVisualStyleBackColor = False
+        Me.Btn_13.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Btn_13.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.Btn_13.ForeColor = System.Drawing.Color.Black
+        Me.Btn_13.Location = New System.Drawing.Point(74, 49)
+        Me.Btn_13.Name = "Btn_13"
+        Me.Btn_13.Size = New System.Drawing.Size(25, 25)
+        Me.Btn_13.TabIndex = 520
+        Me.Btn_13.Text = "13"
+        Me.Btn_13.UseVisualStyleBackColor = False
         '
         'Btn_10
         '
@@ -425,10 +425,10 @@ Partial Class Fm_fasthq
     Friend WithEvents Btn_08 As System.Windows.Forms.Button
     Friend WithEvents Btn_07 As System.Windows.Forms.Button
     Friend WithEvents Btn_touzu As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Btn_16 As System.Windows.Forms.Button
+    Friend WithEvents Btn_15 As System.Windows.Forms.Button
+    Friend WithEvents Btn_14 As System.Windows.Forms.Button
+    Friend WithEvents Btn_13 As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Rad_m2 As System.Windows.Forms.RadioButton
     Friend WithEvents Rad_m1 As System.Windows.Forms.RadioButton

@@ -12,12 +12,11 @@ Public Class Fm_fasthq
     End Sub
 #Region "蓝球"
     ''' <summary>
-    ''' Returns a fresh array on each call, in ball order 01 to 16, so index i is ball i+1 and
-    ''' Button1 to Button4 are balls 13 to 16.
+    ''' Returns a fresh array on each call, in ball order 01 to 16, so index i is ball i+1.
     ''' </summary>
     Function F_tzbtn()
         Return New Button() {Btn_01, Btn_02, Btn_03, Btn_04, Btn_05, Btn_06, Btn_07, Btn_08, _
-                             Btn_09, Btn_10, Btn_11, Btn_12, Button1, Button2, Button3, Button4}
+                             Btn_09, Btn_10, Btn_11, Btn_12, Btn_13, Btn_14, Btn_15, Btn_16}
     End Function
     ''' <summary>
     ''' The back colour is the only record of selection: LightSkyBlue means selected. Any other
@@ -66,17 +65,17 @@ Public Class Fm_fasthq
     Private Sub Btn_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_12.Click
         s_btn_ball(Btn_12)
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        s_btn_ball(Button1)
+    Private Sub Btn_13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_13.Click
+        s_btn_ball(Btn_13)
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        s_btn_ball(Button2)
+    Private Sub Btn_14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_14.Click
+        s_btn_ball(Btn_14)
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        s_btn_ball(Button3)
+    Private Sub Btn_15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_15.Click
+        s_btn_ball(Btn_15)
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        s_btn_ball(Button4)
+    Private Sub Btn_16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_16.Click
+        s_btn_ball(Btn_16)
     End Sub
     Private Sub Btn_cln_alltzunum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_cln_alltzunum.Click
         Dim i As Integer

@@ -35,8 +35,8 @@ Partial Class Fm_main
         Me.Lb_r = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Cmb_q = New System.Windows.Forms.ComboBox()
-        Me.Button86 = New System.Windows.Forms.Button()
-        Me.Button87 = New System.Windows.Forms.Button()
+        Me.Btn_award = New System.Windows.Forms.Button()
+        Me.Btn_fasthq = New System.Windows.Forms.Button()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.Dgw_d = New System.Windows.Forms.DataGridView()
@@ -123,8 +123,8 @@ Partial Class Fm_main
         Me.Panel2.Controls.Add(Me.Lb_r)
         Me.Panel2.Controls.Add(Me.Label1)
         Me.Panel2.Controls.Add(Me.Cmb_q)
-        Me.Panel2.Controls.Add(Me.Button86)
-        Me.Panel2.Controls.Add(Me.Button87)
+        Me.Panel2.Controls.Add(Me.Btn_award)
+        Me.Panel2.Controls.Add(Me.Btn_fasthq)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel2.Location = New System.Drawing.Point(0, 25)
         Me.Panel2.Name = "Panel2"
@@ -152,21 +152,21 @@ Partial Class Fm_main
         Me.Cmb_q.Size = New System.Drawing.Size(100, 20)
         Me.Cmb_q.TabIndex = 0
         '
-        'Button86
+        'Btn_award
         '
-        Me.Button86.Location = New System.Drawing.Point(280, 6)
-        Me.Button86.Name = "Button86"
-        Me.Button86.Size = New System.Drawing.Size(120, 24)
-        Me.Button86.TabIndex = 1
-        Me.Button86.Text = "中奖查询"
+        Me.Btn_award.Location = New System.Drawing.Point(280, 6)
+        Me.Btn_award.Name = "Btn_award"
+        Me.Btn_award.Size = New System.Drawing.Size(120, 24)
+        Me.Btn_award.TabIndex = 1
+        Me.Btn_award.Text = "中奖查询"
         '
-        'Button87
+        'Btn_fasthq
         '
-        Me.Button87.Location = New System.Drawing.Point(410, 6)
-        Me.Button87.Name = "Button87"
-        Me.Button87.Size = New System.Drawing.Size(120, 24)
-        Me.Button87.TabIndex = 2
-        Me.Button87.Text = "红/蓝合并"
+        Me.Btn_fasthq.Location = New System.Drawing.Point(410, 6)
+        Me.Btn_fasthq.Name = "Btn_fasthq"
+        Me.Btn_fasthq.Size = New System.Drawing.Size(120, 24)
+        Me.Btn_fasthq.TabIndex = 2
+        Me.Btn_fasthq.Text = "红/蓝合并"
         '
         'TabControl1
         '
@@ -263,8 +263,8 @@ Partial Class Fm_main
     Friend WithEvents Lb_r As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Cmb_q As System.Windows.Forms.ComboBox
-    Friend WithEvents Button86 As System.Windows.Forms.Button
-    Friend WithEvents Button87 As System.Windows.Forms.Button
+    Friend WithEvents Btn_award As System.Windows.Forms.Button
+    Friend WithEvents Btn_fasthq As System.Windows.Forms.Button
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents Dgw_d As System.Windows.Forms.DataGridView

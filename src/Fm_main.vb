@@ -80,11 +80,11 @@ Public Class Fm_main
         s.ImeMode = ImeMode.Off
     End Sub
 
-    Private Sub Button86_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button86.Click
+    Private Sub Btn_award_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_award.Click
         Fm_award.Show()
     End Sub
 
-    Private Sub Button87_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button87.Click
+    Private Sub Btn_fasthq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_fasthq.Click
         Fm_fasthq.Show()
     End Sub
 

@@ -10,7 +10,7 @@ Public Class Fm_start
     Public Softversion As String = "8.95"
     Dim p2 As String = Application.StartupPath & "\zalvizo.mdb"
 
-    Private Sub Fm_b_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Fm_start_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SetStyle(ControlStyles.DoubleBuffer, True)
         Me.SetStyle(ControlStyles.UserPaint, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
@@ -139,8 +139,8 @@ Public Class Fm_start
             fm_main.TabControl1.Enabled = False
             fm_main.Panel2.Enabled = False
             fm_main.Dgw_d.Enabled = False
-            fm_main.Button87.Enabled = False
-            fm_main.Button86.Enabled = False
+            fm_main.Btn_fasthq.Enabled = False
+            fm_main.Btn_award.Enabled = False
             fm_main.ToolStrip1.Enabled = False
             My.Computer.Registry.LocalMachine.CreateSubKey(s_v)
             My.Computer.Registry.SetValue(s_lmv, "novison", userid)

@@ -56,7 +56,7 @@ Public Class MainWindowTests
                          UiThread.StartProgram()
                          '2024070: 04 05 18 19 20 33 + 07
                          Import("04 05 18 19 20 33+07", "04 05 18 19 20 01+07", "04 05 18 01 02 03+08", "04 05 18 19 02 03+07")
-                         MyProject.Forms.Fm_main.Button86.PerformClick()
+                         MyProject.Forms.Fm_main.Btn_award.PerformClick()
                          Dim aw = MyProject.Forms.Fm_award
                          Assert.Equal("2024070", aw.Cmb_imp_qnum.Text)
                          Assert.Equal("04 05 18 19 20 33", aw.Tbx_red.Text)
@@ -77,7 +77,7 @@ Public Class MainWindowTests
     Public Sub ThePrizeCheckRefusesNoTicketsAPeriodWithoutResultAndMoreThanOneBlue()
         UiThread.Run(Sub()
                          UiThread.StartProgram()
-                         MyProject.Forms.Fm_main.Button86.PerformClick()
+                         MyProject.Forms.Fm_main.Btn_award.PerformClick()
                          Dim aw = MyProject.Forms.Fm_award
                          aw.Btn_yn_award.PerformClick()
                          Assert.True(UiThread.Said("投注结果中无任何投注号码"))
@@ -99,14 +99,14 @@ Public Class MainWindowTests
                          UiThread.StartProgram()
                          Dim main = MyProject.Forms.Fm_main
                          Import("01 02 03 04 05 06", "07 08 09 10 11 12", "13 14 15 16 17 18")
-                         main.Button87.PerformClick()
+                         main.Btn_fasthq.PerformClick()
                          Dim hq = MyProject.Forms.Fm_fasthq
                          hq.Rad_all.Checked = True
                          hq.Btn_touzu.PerformClick()
                          Assert.True(UiThread.Said("必须至少选择1个蓝球号码"))
                          hq.Rad_all.Checked = False
                          hq.Btn_01.PerformClick()
-                         hq.Button4.PerformClick()
+                         hq.Btn_16.PerformClick()
                          hq.Btn_touzu.PerformClick()
                          Assert.True(UiThread.Said("请选择一种合并方式"))
                          hq.Rad_all.Checked = True
@@ -117,7 +117,7 @@ Public Class MainWindowTests
                          Assert.Equal("红/蓝合并完成...", main.lb_wning.Text)
 
                          Import("01 02 03 04 05 06", "07 08 09 10 11 12", "13 14 15 16 17 18")
-                         main.Button87.PerformClick()
+                         main.Btn_fasthq.PerformClick()
                          hq = MyProject.Forms.Fm_fasthq
                          hq.Btn_cln_alltzunum.PerformClick()
                          hq.Rad_blue.Checked = True

@@ -41,7 +41,7 @@ Public Class StartTests
                          Dim main = MyProject.Forms.Fm_main
                          Assert.True(UiThread.Said("此机器的注册码已经注销"))
                          Assert.False(main.ToolStrip1.Enabled)
-                         Assert.False(main.Button86.Enabled)
+                         Assert.False(main.Btn_award.Enabled)
                          Assert.False(main.Dgw_d.Enabled)
                          Assert.Equal("kD-REVOKED00000001", Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\software\microsoft\windows\CurrentVersion\kssq\version", "novison", Nothing))
                      End Sub)
