@@ -17,7 +17,7 @@ Public Module UiThread
     Public Sub Run(ByVal job As Action)
         SyncLock Jobs
             If Worker Is Nothing Then
-                Worker = New Thread(AddressOf Loop_) With {.IsBackground = True}
+                Worker = New Thread(AddressOf RunJobs) With {.IsBackground = True}
                 Worker.SetApartmentState(ApartmentState.STA)
                 Worker.Start()
                 AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf CloseAtEnd
@@ -39,7 +39,7 @@ Public Module UiThread
         If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
-    Private Sub Loop_()
+    Private Sub RunJobs()
         Closer = New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler Closer.Tick, AddressOf CloseBoxes
         Closer.Start()
