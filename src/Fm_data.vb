@@ -48,15 +48,15 @@ Partial Public Class Fm_data
             J = Val(Cmb_d_q.Text)
         End If
         For I = 0 To Dgw_d.RowCount - 1
-            Dim str10, str11 As String
-            str10 = "" : str11 = ""
+            Dim str_q, str_d As String
+            str_q = "" : str_d = ""
             If Dgw_d.Rows(I).Cells(1).Value.ToString <> Nothing Then
                 Nrows += 1
-                str10 = Dgw_d.Rows(I).Cells(0).Value : str11 = Dgw_d.Rows(I).Cells(1).Value.ToString
+                str_q = Dgw_d.Rows(I).Cells(0).Value : str_d = Dgw_d.Rows(I).Cells(1).Value.ToString
                 ' Keeps only the last J non-empty rows in grid order. With Nums = 120 and J = 50,
                 ' rows 71 to 120 are added; when J exceeds Nums the bound goes negative and every
                 ' row is added.
-                If Nrows > Nums - J Then Dgw_v.Rows.Add(str10, str11)
+                If Nrows > Nums - J Then Dgw_v.Rows.Add(str_q, str_d)
             End If
         Next
         ' NotSortable stops header clicks from reordering rows; the Sort call below still orders
@@ -100,14 +100,14 @@ Partial Public Class Fm_data
         End If
 
         For I = 0 To Dgw_d.RowCount - 1
-            Dim str10, str11, str12 As String
-            str10 = "" : str11 = "" : str12 = ""
+            Dim str_q, str_d, str_h As String
+            str_q = "" : str_d = "" : str_h = ""
             If Dgw_d.Rows(I).Cells(2).Value.ToString <> Nothing Then
                 Nrows += 1
-                str10 = Dgw_d.Rows(I).Cells(0).Value : str11 = Dgw_d.Rows(I).Cells(1).Value : str12 = Dgw_d.Rows(I).Cells(2).Value
+                str_q = Dgw_d.Rows(I).Cells(0).Value : str_d = Dgw_d.Rows(I).Cells(1).Value : str_h = Dgw_d.Rows(I).Cells(2).Value
                 ' Same window as the red-ball view, but counted over rows whose blue-ball cell is
                 ' non-empty, so a row without a blue ball is skipped even if it has red balls.
-                If Nrows > Nums - J Then Dgw_v.Rows.Add(str10, str11, str12)
+                If Nrows > Nums - J Then Dgw_v.Rows.Add(str_q, str_d, str_h)
             End If
         Next
         For I = 0 To Dgw_v.ColumnCount - 1
