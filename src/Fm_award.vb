@@ -1,7 +1,7 @@
 Option Compare Text
 
 Public Class Fm_award
-    Dim KFunc As New KFUN
+    Dim KFun As New KFUN
 
     Private Sub Fm_award_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.issq
@@ -85,7 +85,7 @@ Public Class Fm_award
 
         ' "?" marks a draw without a result and is also the boxes' initial text.
         If Tbx_red.Text = "?" Or Tbx_blue.Text = "?" Then
-            KFunc.S_MsgA("所选兑奖期号的开奖结果不完整!" & vbNewLine & "请更新数据后重新选择正确的期号。")
+            KFun.S_MsgA("所选兑奖期号的开奖结果不完整!" & vbNewLine & "请更新数据后重新选择正确的期号。")
             Exit Sub
         Else
 
@@ -94,7 +94,7 @@ Public Class Fm_award
             ' blue at 19, and 22 puts it at 21. Any other length of 22 or less leaves bet_type at
             ' 0. With no ticket in TmpTB there is nothing to check.
             If Fm_main.TmpTB.Rows.Count = 0 Then
-                KFunc.S_MsgA("投注结果中无任何投注号码!" & vbNewLine & "请先导入投注号码。")
+                KFun.S_MsgA("投注结果中无任何投注号码!" & vbNewLine & "请先导入投注号码。")
                 Exit Sub
             End If
             If Fm_main.TmpTB.Rows(0).Item(0).length = 17 Then
@@ -106,7 +106,7 @@ Public Class Fm_award
             End If
 
             If Fm_main.TmpTB.Rows(0).Item(0).length > 22 Then
-                KFunc.S_MsgA("现在的投注结果中可能不止一个蓝球号码!" & vbNewLine & vbNewLine & "请将投注结果转换为标准的 6 + 1 投注形式!")
+                KFun.S_MsgA("现在的投注结果中可能不止一个蓝球号码!" & vbNewLine & vbNewLine & "请将投注结果转换为标准的 6 + 1 投注形式!")
                 Exit Sub
             End If
 
@@ -296,7 +296,7 @@ Public Class Fm_award
 
             ' wing_total counts winning tiers, not winning tickets.
             If wing_total = 0 Then
-                KFunc.S_MsgA("投注结果中无任何中奖投注!")
+                KFun.S_MsgA("投注结果中无任何中奖投注!")
             End If
 
             Fm_main.Bar1.Visible = False

@@ -1,7 +1,7 @@
 Option Compare Text
 
 Public Class Fm_fasthq
-    Dim KFunHelper As New KFUN
+    Dim KFun As New KFUN
 
     Private Sub Fm_fasthq_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '蓝球按钮
@@ -107,7 +107,7 @@ Public Class Fm_fasthq
             End If
         Next i
         If x = 0 Then
-            KFunHelper.S_MsgA("必须至少选择1个蓝球号码!")
+            KFun.S_MsgA("必须至少选择1个蓝球号码!")
             Return
         End If
         ' The second pass tests the same colour in the same order, so it fills exactly x slots, in
@@ -130,7 +130,7 @@ Public Class Fm_fasthq
             y = 0
         End If
         If y = 0 Then
-            KFunHelper.S_MsgA("请选择一种合并方式!")
+            KFun.S_MsgA("请选择一种合并方式!")
             Return
         End If
         ' Only row 0 is checked, and the grid must have at least one row. A value longer than 17

@@ -124,7 +124,7 @@ Public Class Fm_main
     '媒体预测: C_Med_Y 为 Cmb_q 上一期, C_Med_T 为 Cmb_q 当期; 每项为 "名称 十二个红球两位数连写三个蓝球两位数"
     Public C_Med_Y As New Collection
     Public C_Med_T As New Collection
-    Private KFunM As New KFUN
+    Private KFun As New KFUN
 
     ''' <summary>
     ''' 从升级服务器的媒体预测页面 media.htm 读入媒体预测, 每行 "期号 媒体名称 十二红三蓝":
@@ -213,8 +213,8 @@ Public Class Fm_main
     Public Function F_spec_allhe(ByVal hm As String, ByVal s_name As String) As Integer
         Dim h As Integer = 0, n, w, mx, mn As Integer
         If Trim(hm) = "" Then Return 0
-        If s_name = "间距合" Then Return KFunM.F_jianqu(hm, 1, 1) Mod 10
-        If s_name = "尾位积合" Then Return KFunM.F_WeiWeijihe(hm, 1, 1) Mod 10
+        If s_name = "间距合" Then Return KFun.F_jianqu(hm, 1, 1) Mod 10
+        If s_name = "尾位积合" Then Return KFun.F_WeiWeijihe(hm, 1, 1) Mod 10
         mx = 0 : mn = 99
         For i As Integer = 1 To hm.Length Step 3
             n = Val(Mid(hm, i, 2)) : w = n Mod 10
@@ -226,14 +226,14 @@ Public Class Fm_main
                 Case "小码合" : If n <= 16 Then h += n
                 Case "奇码合" : If n Mod 2 = 1 Then h += n
                 Case "偶码合" : If n Mod 2 = 0 Then h += n
-                Case "质码合" : If KFunM.F_zh_int(n) = 1 Then h += n
-                Case "合码合" : If KFunM.F_zh_int(n) <> 1 Then h += n
+                Case "质码合" : If KFun.F_zh_int(n) = 1 Then h += n
+                Case "合码合" : If KFun.F_zh_int(n) <> 1 Then h += n
                 Case "大尾合" : If w >= 5 Then h += w
                 Case "小尾合" : If w < 5 Then h += w
                 Case "奇尾合" : If w Mod 2 = 1 Then h += w
                 Case "偶尾合" : If w Mod 2 = 0 Then h += w
-                Case "合尾合" : If KFunM.F_zh_int(w) <> 1 Then h += w
-                Case "质尾合" : If KFunM.F_zh_int(w) = 1 Then h += w
+                Case "合尾合" : If KFun.F_zh_int(w) <> 1 Then h += w
+                Case "质尾合" : If KFun.F_zh_int(w) = 1 Then h += w
             End Select
         Next
         If s_name = "跨度合" Then h = mx - mn
