@@ -47,7 +47,7 @@ Partial Public Class Fm_data
         '生成临时数组
         Dim zq_count As Integer = 0   '全部期数
         Dim Td_count As Integer = 0   '实际统计期数
-        Dim ks_wei, tend_x, tend_n As Integer '计算统计值变量
+        Dim ks_wei, tend_n As Integer '计算统计值变量
         Dim QiHaoCount As Integer = 0  '期号计数
         Dim Bar_x As Integer = 0
         Dim Ac As Integer
@@ -213,7 +213,7 @@ Partial Public Class Fm_data
         '生成临时数组
         Dim zq_count As Integer = 0   '全部期数
         Dim Td_count As Integer = 0   '实际统计期数
-        Dim ks_wei, tend_x, tend_n As Integer '计算统计值变量
+        Dim ks_wei, tend_n As Integer '计算统计值变量
         Dim QiHaoCount As Integer = 0  '期号计数
         Dim Bar_x As Integer = 0
         Dim bj As Integer
@@ -244,7 +244,6 @@ Partial Public Class Fm_data
         For i = 0 To Me.Dgw_d.RowCount - 1
             bj = 0
             QiHaoCount += 1
-            If i > 0 Then If Not Me.Dgw_d.Rows(i - 1).Cells(1).Value.ToString = Nothing Then Dim ya_sh As String = CStr(Me.Dgw_d.Rows(i - 1).Cells(1).Value)
             If Not Me.Dgw_d.Rows(i).Cells(1).Value.ToString = Nothing Then
                 Td_count += 1
                 Dim sh_qihao As String = CStr(Me.Dgw_d.Rows(i).Cells(0).Value)
@@ -349,7 +348,7 @@ Partial Public Class Fm_data
         '生成临时数组
         Dim zq_count As Integer = 0   '全部期数
         Dim Td_count As Integer = 0   '实际统计期数
-        Dim ks_wei, tend_x, tend_n As Integer '计算统计值变量
+        Dim ks_wei, tend_n As Integer '计算统计值变量
         Dim QiHaoCount As Integer = 0  '期号计数
         Dim Bar_x As Integer = 0
         Dim sd As Integer
