@@ -1,6 +1,4 @@
 Option Compare Text
-Imports System.Text.RegularExpressions '正则表达式命名空间
-
 
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
