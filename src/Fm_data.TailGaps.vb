@@ -285,11 +285,10 @@ Partial Public Class Fm_data
                     Dgw_v.Rows.Add(qh, hq, hs, pws_sliishu.PadLeft(6), pzls, pzzh)
                     '杀尾
                     bj = 0
-                    Dim tmp As Integer = pws_sliishu.Length
-                    For b = 1 To tmp
+                    For b = 1 To pws_sliishu.Length
                         ' The kill counts as failed only when pzzh equals one digit of this draw's
                         ' group. Failed kills get a grey cell and all others add to bk.
-                        If pzzh.ToString = Mid(pws_sliishu, b, 1) Then bj = 1 : Exit For
+                        If pzzh = Mid(pws_sliishu, b, 1) Then bj = 1 : Exit For
 
                     Next
 
