@@ -590,7 +590,7 @@ Partial Public Class Fm_data
                     ' The kill counts as a success when i3 matches none of the drawn final digits;
                     ' otherwise column 5 is greyed.
                     For s = 1 To i4.Length
-                        If i3.ToString = Mid(i4, s, 1) Then
+                        If i3 = Mid(i4, s, 1) Then
                             youno = 1
                             Exit For
                         End If
