@@ -404,12 +404,10 @@ Partial Public Class Fm_data
         '－－－－－－－－－－－以上是因为测试恩乘上时，后台数据会降
 
 
-        Dim r4 As Integer
         '确定存档期（后部分）
         i = 0
         Dim t As Integer = 0
         Dim SjMax As Integer = 0
-        r4 = 0
         Dim k As Integer = 0
         For j = 0 To Dgw_d.RowCount - 1
             If Dgw_d.Rows(j).Cells(1).Value.ToString <> Nothing Then i = i + 1
@@ -437,7 +435,6 @@ Partial Public Class Fm_data
             '循环接行
             hm = "" : xrq = ""
             m = m + 1 '为进度条赋值
-            r4 = 0
             ' A fresh zeroed array each row. A string with fewer than six numbers leaves the
             ' remaining positions at remainder 0. More than six numbers overruns the array.
             ReDim hmErYWeiArray(5) '为每个号码定位数组（0-5）
@@ -450,8 +447,7 @@ Partial Public Class Fm_data
                 For j = 1 To Len(xrq) Step 3
                     k = k + 1 '为定位数组赋值
                     ' For example, "07" gives 7 Mod 3 = 1.
-                    r4 = Val(Mid(xrq, j, 2)) Mod 3 '取余0,1,2
-                    hmErYWeiArray(k - 1) = r4 '赋值给定位数组0-5
+                    hmErYWeiArray(k - 1) = Val(Mid(xrq, j, 2)) Mod 3 '取余0,1,2，赋值给定位数组0-5
                 Next
                 'hmYWei0Qu0YL "为号码的历史余数－－－
 
