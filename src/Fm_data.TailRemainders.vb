@@ -57,7 +57,7 @@ Partial Public Class Fm_data
         Dim wcs1(2), wcs2(2), wcs3(2), wcs4(2), wcs5(2), wcs6(2) As Integer '各笔出现次数
 
 
-        Dim na, k, zb As Integer
+        Dim na, zb As Integer
         Dim wd, w1d1 As Integer
         Dim cka, w012cs As Integer
 
@@ -67,7 +67,6 @@ Partial Public Class Fm_data
         zb = 0   '行数
         wd = 0
         w1d1 = 0
-        k = 0
         w012cs = 0
 
         '提取近期数据若遗漏为０整行将出数据异常，所以做键期处理
@@ -108,7 +107,6 @@ Partial Public Class Fm_data
             '
             sdrnr = "" : sdrnr2 = ""
             na += 1
-            k = 0
             Dim sdsz(5) As Integer
 
             w012cs = 0 '统计６个数次
@@ -127,10 +125,7 @@ Partial Public Class Fm_data
                     ' final digit of a two-digit number, and keeps its remainder by 3. "01 02 03
                     ' 04 05 06" gives 1,2,0,1,2,0. The draw text must hold exactly six numbers in
                     ' this layout, since sdsz has six slots.
-                    k = Val(Mid(sdrnr2, s, 1)) Mod 3
-
-
-                    sdsz(w012cs - 1) = k
+                    sdsz(w012cs - 1) = Val(Mid(sdrnr2, s, 1)) Mod 3
 
                 Next
 
