@@ -69,7 +69,6 @@ Partial Public Class Fm_data
         Dim num_h() As Integer = {0, 0, 0, 0, 0, 0, 0}
         Dim num_w() As Integer = {0, 0, 0, 0, 0, 0, 0}
         Dim num_d_q As String = "" : Dim num_d As String = ""
-        Dim wh As Integer
         For i = 0 To Math.Min(num_start, Dgw_d.RowCount - 1)
             num_z_tj = num_z_tj + 1       '总期数
             num_d_q = "" : num_d = ""
@@ -83,8 +82,7 @@ Partial Public Class Fm_data
             ' Rows before index 6 get no cold, warm and hot split and show "-" placeholders
             ' instead.
             If i >= 6 Then                                         '计算最大遗漏位置
-                wh = F_CWH(num_d).length - 1
-                For j = 0 To wh
+                For j = 0 To F_CWH(num_d).Length - 1
                     str_cwh(j) = F_CWH(num_d)(j)
                 Next
                 ' Each red ball takes three characters, two digits and a separator, so Mid with
