@@ -447,7 +447,7 @@ Partial Public Class Fm_data
                 If num_g_tj > num_tj - nr Then
                     nrow += 1
                     Dgw_v.Rows.Add(str_q, str_d, str_zs(nw))
-                    For j = 0 To 27
+                    For j = 0 To lh_zd.Length - 1
                         If lh_zd(j) = 0 Then
                             lh_cs(j) = lh_cs(j) + 1
                             Dgw_v.Rows(nrow - 1).Cells(j + 3).Value = "●"
