@@ -228,7 +228,7 @@ Partial Public Class Fm_data
     '红球综合遗漏（连号）
     Private Sub S_zs_linkseat()
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, nrow, wz_num, wz_num_ZR(), start_num, num_g_tj, num_z_tj, wz_num_ZD(), wz_num_CS(), num_lh_num As Integer
+        Dim i, j, nrow, wz_num, wz_num_ZR(), bar_num, num_g_tj, num_z_tj, wz_num_ZD(), wz_num_CS(), num_lh_num As Integer
         Dim col(7) As DataGridViewTextBoxColumn
         For i = 0 To col.Length - 1
             col(i) = New DataGridViewTextBoxColumn()
@@ -251,7 +251,7 @@ Partial Public Class Fm_data
         ' Gap counters start from these fixed values rather than zero, so both the shown gaps and
         ' the longest-gap figures begin from them.
         wz_num_ZD(0) = 1 : wz_num_ZD(1) = 0 : wz_num_ZD(2) = 17 : wz_num_ZD(3) = 1 : wz_num_ZD(4) = 2
-        wz_num = 0 : nrow = 0 : start_num = 0 : num_g_tj = 0 : num_z_tj = 0 : num_lh_num = 0
+        wz_num = 0 : nrow = 0 : bar_num = 0 : num_g_tj = 0 : num_z_tj = 0 : num_lh_num = 0
         For i = 0 To Dgw_d.RowCount - 1
             If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
                 num_z_tj = num_z_tj + 1                                         '总期数
@@ -322,8 +322,8 @@ Partial Public Class Fm_data
                 End If
             End If
             If num_lh_num Mod 100 = 0 Then
-                start_num = start_num + 1
-                Bar.Value = start_num
+                bar_num = bar_num + 1
+                Bar.Value = bar_num
             End If
         Next
         For j = 0 To wz_num_ZD.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
@@ -359,7 +359,7 @@ Partial Public Class Fm_data
     '红球综合遗漏区间
     Private Sub S_zs_interval()
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, nrow, nlen, nr, num_tj, num_g_tj, nw, num_tj_z As Integer
+        Dim i, j, nrow, bar_num, nr, num_tj, num_g_tj, nw, num_tj_z As Integer
         ' There are 31 columns: issue, numbers and pattern, then one column for each of the 28
         ' patterns in str_zs.
         Dim col(30) As DataGridViewTextBoxColumn
@@ -393,7 +393,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).HeaderText = str_zs(i - 3).Replace("-", "") '设置表头
             Dgw_v.Columns(i).DefaultCellStyle.ForeColor = Color.Gray
         Next
-        nrow = 0 : nlen = 0 : nr = 0 : num_tj = 0 : num_g_tj = 0 : nw = 0 : num_tj_z = 0
+        nrow = 0 : bar_num = 0 : nr = 0 : num_tj = 0 : num_g_tj = 0 : nw = 0 : num_tj_z = 0
         For i = 0 To Dgw_d.RowCount - 1
             If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
                 num_tj = num_tj + 1 '总期数
@@ -461,8 +461,8 @@ Partial Public Class Fm_data
                 End If
             End If
             If num_tj_z Mod 100 = 0 Then
-                nlen = nlen + 1
-                Bar.Value = nlen
+                bar_num = bar_num + 1
+                Bar.Value = bar_num
             End If
         Next
         For j = 0 To lh_zd.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
