@@ -69,7 +69,6 @@ Partial Public Class Fm_data
         Dim num_h() As Integer = {0, 0, 0, 0, 0, 0, 0}
         Dim num_w() As Integer = {0, 0, 0, 0, 0, 0, 0}
         Dim num_d_q As String = "" : Dim num_d As String = ""
-        Dim wh As Integer
         For i = 0 To Math.Min(num_start, Dgw_d.RowCount - 1)
             num_z_tj = num_z_tj + 1       '总期数
             num_d_q = "" : num_d = ""
@@ -83,8 +82,7 @@ Partial Public Class Fm_data
             ' Rows before index 6 get no cold, warm and hot split and show "-" placeholders
             ' instead.
             If i >= 6 Then                                         '计算最大遗漏位置
-                wh = F_CWH(num_d).length - 1
-                For j = 0 To wh
+                For j = 0 To F_CWH(num_d).Length - 1
                     str_cwh(j) = F_CWH(num_d)(j)
                 Next
                 ' Each red ball takes three characters, two digits and a separator, so Mid with
@@ -230,7 +228,7 @@ Partial Public Class Fm_data
     '红球综合遗漏（连号）
     Private Sub S_zs_linkseat()
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, nrow, wz_num, wz_num_ZR(), start_num, num_g_tj, num_z_tj, wz_num_ZD(), wz_num_CS(), num_lh_num As Integer
+        Dim i, j, nrow, wz_num, wz_num_ZR(), bar_num, num_g_tj, num_z_tj, wz_num_ZD(), wz_num_CS(), num_lh_num As Integer
         Dim col(7) As DataGridViewTextBoxColumn
         For i = 0 To col.Length - 1
             col(i) = New DataGridViewTextBoxColumn()
@@ -253,7 +251,7 @@ Partial Public Class Fm_data
         ' Gap counters start from these fixed values rather than zero, so both the shown gaps and
         ' the longest-gap figures begin from them.
         wz_num_ZD(0) = 1 : wz_num_ZD(1) = 0 : wz_num_ZD(2) = 17 : wz_num_ZD(3) = 1 : wz_num_ZD(4) = 2
-        wz_num = 0 : nrow = 0 : start_num = 0 : num_g_tj = 0 : num_z_tj = 0 : num_lh_num = 0
+        wz_num = 0 : nrow = 0 : bar_num = 0 : num_g_tj = 0 : num_z_tj = 0 : num_lh_num = 0
         For i = 0 To Dgw_d.RowCount - 1
             If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
                 num_z_tj = num_z_tj + 1                                         '总期数
@@ -324,8 +322,8 @@ Partial Public Class Fm_data
                 End If
             End If
             If num_lh_num Mod 100 = 0 Then
-                start_num = start_num + 1
-                Bar.Value = start_num
+                bar_num = bar_num + 1
+                Bar.Value = bar_num
             End If
         Next
         For j = 0 To wz_num_ZD.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
@@ -361,7 +359,7 @@ Partial Public Class Fm_data
     '红球综合遗漏区间
     Private Sub S_zs_interval()
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, nrow, nlen, nr, num_tj, num_g_tj, nw, num_tj_z As Integer
+        Dim i, j, nrow, bar_num, nr, num_tj, num_g_tj, nw, num_tj_z As Integer
         ' There are 31 columns: issue, numbers and pattern, then one column for each of the 28
         ' patterns in str_zs.
         Dim col(30) As DataGridViewTextBoxColumn
@@ -395,7 +393,7 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).HeaderText = str_zs(i - 3).Replace("-", "") '设置表头
             Dgw_v.Columns(i).DefaultCellStyle.ForeColor = Color.Gray
         Next
-        nrow = 0 : nlen = 0 : nr = 0 : num_tj = 0 : num_g_tj = 0 : nw = 0 : num_tj_z = 0
+        nrow = 0 : bar_num = 0 : nr = 0 : num_tj = 0 : num_g_tj = 0 : nw = 0 : num_tj_z = 0
         For i = 0 To Dgw_d.RowCount - 1
             If (Not (Dgw_d.Rows(i).Cells(1).Value.ToString() = Nothing)) Then   '总期数已开奖
                 num_tj = num_tj + 1 '总期数
@@ -449,7 +447,7 @@ Partial Public Class Fm_data
                 If num_g_tj > num_tj - nr Then
                     nrow += 1
                     Dgw_v.Rows.Add(str_q, str_d, str_zs(nw))
-                    For j = 0 To 27
+                    For j = 0 To lh_zd.Length - 1
                         If lh_zd(j) = 0 Then
                             lh_cs(j) = lh_cs(j) + 1
                             Dgw_v.Rows(nrow - 1).Cells(j + 3).Value = "●"
@@ -463,8 +461,8 @@ Partial Public Class Fm_data
                 End If
             End If
             If num_tj_z Mod 100 = 0 Then
-                nlen = nlen + 1
-                Bar.Value = nlen
+                bar_num = bar_num + 1
+                Bar.Value = bar_num
             End If
         Next
         For j = 0 To lh_zd.Length - 1 '最后仍在遗漏的也计入历史最大遗漏
