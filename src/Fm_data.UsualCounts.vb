@@ -6,7 +6,7 @@ Partial Public Class Fm_data
     '***模拟生成走势编码***'用法：Call S_zs_numsA[必须先检出生成所有开奖期数据的DGW_d，通过显示到dgw_v]
 
     Private Sub S_zs_numsA()
-        Dim K, N, Nl, Nk, N2, Nmax, Ntime As Integer, Aa, Ab As String    '后面aa、ab是当前的开奖号和该开奖号的开奖期
+        Dim K, N, Nl, Nk, N2, Nmax, Ntime As Integer, Aa, Ab As String    '后面aa、ab是当前的开奖期和该期的开奖号
         Dim kh9() As Integer                                              '各类号的个数(奇、质、大、重复、除3余)
         Dim Aa0 As String = "01 02 03 04 05 06"                           '引用的上期开奖号
         ' Seed gaps in force before the first row, indexed by how many numbers of a draw fall in
