@@ -1,7 +1,4 @@
 Option Compare Text
-Imports System.Math
-Imports System.Data.OleDb
-Imports System.Data.OleDb.OleDbConnection
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,5 @@
 Option Compare Text
 Option Strict Off
-Imports System.Math
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
