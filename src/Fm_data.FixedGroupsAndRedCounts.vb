@@ -17,7 +17,6 @@ Partial Public Class Fm_data
         Dim k As Integer
         Dim ipos As Integer
         Dim zhzfs As Integer = 0
-        Dim yth As Integer = 0
 
 
         ' The header loop below writes zzone(icol - 2), so the grid may have at most 10 columns
@@ -506,7 +505,6 @@ Partial Public Class Fm_data
         Dim Arrc(7) As DataGridViewTextBoxColumn '生成下标为0-7的8个列数组
         Dim j As Integer
         Dim int1 As Integer = 0
-        Dim totint As Integer = 0 '统计
         Dim tjcs As Integer
         Dim strarry(7) As String '加载4 列的标题
         strarry(0) = "红球号码"
@@ -621,7 +619,6 @@ Partial Public Class Fm_data
         Dim Arrc(7) As DataGridViewTextBoxColumn '生成下标为0-7的8个列数组
         Dim j As Integer
         Dim int1 As Integer = 0
-        Dim totint As Integer = 0 '统计
         Dim tjcs As Integer
 
         Dim strarry(7) As String '加载4 列的标题
