@@ -218,7 +218,7 @@ Partial Public Class Fm_data
         Dim j As Integer
         Dim k As Integer
         Dim icol As Integer
-        Dim int1 As Integer = 0
+        Dim prog As Integer = 0
 
         '生成35个字段的列数组
         Dim zDgcol(34) As DataGridViewTextBoxColumn
@@ -437,8 +437,8 @@ Partial Public Class Fm_data
             End If
 
             If tjh Mod 100 = 0 Then
-                int1 = int1 + 1
-                Bar.Value = int1
+                prog = prog + 1
+                Bar.Value = prog
             End If
         Next
         '将没有遗漏信息的展示为0
@@ -504,7 +504,7 @@ Partial Public Class Fm_data
         Dim i As Integer '定义第一个选择结构
         Dim Arrc(7) As DataGridViewTextBoxColumn '生成下标为0-7的8个列数组
         Dim j As Integer
-        Dim int1 As Integer = 0
+        Dim prog As Integer = 0
         Dim tjcs As Integer
         Dim strarry(7) As String '加载4 列的标题
         strarry(0) = "红球号码"
@@ -579,8 +579,8 @@ Partial Public Class Fm_data
                 Next
             End If
             If tjcs Mod 100 = 0 Then '这个染色的代码占了时间的90%，故改用isnum(34)加用时间从15秒1/4->4秒
-                int1 = int1 + 1
-                Bar.Value = int1
+                prog = prog + 1
+                Bar.Value = prog
             End If
         Next
 
@@ -618,7 +618,7 @@ Partial Public Class Fm_data
         Dim i As Integer '定义第一个选择结构
         Dim Arrc(7) As DataGridViewTextBoxColumn '生成下标为0-7的8个列数组
         Dim j As Integer
-        Dim int1 As Integer = 0
+        Dim prog As Integer = 0
         Dim tjcs As Integer
 
         Dim strarry(7) As String '加载4 列的标题
@@ -698,8 +698,8 @@ Partial Public Class Fm_data
 
 
             If tjcs Mod 100 = 0 Then
-                int1 = int1 + 1
-                Bar.Value = int1
+                prog = prog + 1
+                Bar.Value = prog
             End If
         Next
 
