@@ -382,12 +382,12 @@ Partial Public Class Fm_data
                 ' Characters 1-2 hold the first number and 16-17 the sixth, so this is last minus
                 ' first. For a sorted draw of six different numbers from 1 to 33, it runs from 5
                 ' (01 to 06) to 32 (01 to 33).
-                Dim CenAC As Integer = Val(Mid(Dno, 16, 2)) - Val(Mid(Dno, 1, 2))
+                Dim CenKd As Integer = Val(Mid(Dno, 16, 2)) - Val(Mid(Dno, 1, 2))
                 Dim RnoArray(32) As Integer
                 '统计次数
-                CenRed(CenAC) = CenRed(CenAC) + 1
+                CenRed(CenKd) = CenRed(CenKd) + 1
                 '遗漏
-                RnoArray(CenAC) = 1
+                RnoArray(CenKd) = 1
                 ' The loop and the listing must cover the same range. Indexes below 5 are never
                 ' updated.
                 For N = 5 To 32
@@ -481,22 +481,22 @@ Partial Public Class Fm_data
             M = M + 1
             If Fm_main.Dgw_d.Rows(I).Cells(1).Value.ToString <> vbNullString Then
                 Dim Dno As String = Fm_main.Dgw_d.Rows(I).Cells(1).Value
-                Dim CenAC As Integer = 0
+                Dim CenHe As Integer = 0
                 Dim To1 As Integer
                 ' Step 3 lands on each two-digit field: positions 1, 4, 7, 10, 13 and 16 of a
                 ' 17-character string, e.g. "01 02 03 04 05 06" sums to 21.
                 For To1 = 1 To Dno.Length Step 3
                     Dim ToS As Integer = Val(Mid(Dno, To1, 2))
-                    CenAC = CenAC + ToS
+                    CenHe = CenHe + ToS
                 Next
                 ' Six different numbers from 1 to 33 sum to at least 21 (1 to 6) and at most 183
                 ' (28 to 33). That is why 183 bounds the arrays and 21 starts the loop and the
                 ' listing.
                 Dim RnoArray(183) As Integer
                 '统计次数
-                CenRed(CenAC) = CenRed(CenAC) + 1
+                CenRed(CenHe) = CenRed(CenHe) + 1
                 '遗漏
-                RnoArray(CenAC) = 1
+                RnoArray(CenHe) = 1
                 For N = 21 To 183
                     If RnoArray(N) = 1 Then
                         If LRedTMP(N) >= LRedMax(N) Then LRedMax(N) = LRedTMP(N)
