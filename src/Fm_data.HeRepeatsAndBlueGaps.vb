@@ -235,8 +235,8 @@ Partial Public Class Fm_data
                 KS = KS + 1
 
                 AH_s = Dgw_V.Rows(I).Cells(1).Value
-                ' SA holds the previous draw's sums and bSA holds the current draw's sums. The
-                ' names are reversed from the five-sum routine.
+                ' bSA holds the previous draw's sums and SA holds the current draw's sums, as
+                ' bAH_s and AH_s hold the two draws.
                 ReDim SA(15), bSA(15)
 
                 If I > 0 Then
@@ -250,21 +250,21 @@ Partial Public Class Fm_data
                 For J = 0 To Col_name.Length - 2
                     ' The Col_name entries are used both as headers and as the argument to
                     ' F_spec_allhe, so editing a label also changes this call.
-                    SA(J) = Fm_main.F_spec_allhe(bAH_s, Col_name(J))
-                    bSA(J) = Fm_main.F_spec_allhe(AH_s, Col_name(J))
+                    bSA(J) = Fm_main.F_spec_allhe(bAH_s, Col_name(J))
+                    SA(J) = Fm_main.F_spec_allhe(AH_s, Col_name(J))
                 Next
 
                 YM = 0
                 For WS = 0 To 15
-                    If bSA(WS) = SA(WS) Then
+                    If SA(WS) = bSA(WS) Then
                         YM = YM + 1
                     End If
                 Next
                 TJ_HZM(YM) = TJ_HZM(YM) + 1
                 ' Sums fill columns 2 to ColumnCount-2, and the last column holds YM.
                 For WS = 2 To Dgw_V.ColumnCount - 2
-                    Dgw_V.Rows(I).Cells(WS).Value = bSA(WS - 2)
-                    If bSA(WS - 2) = SA(WS - 2) Then
+                    Dgw_V.Rows(I).Cells(WS).Value = SA(WS - 2)
+                    If SA(WS - 2) = bSA(WS - 2) Then
                         Dgw_V.Rows(I).Cells(WS).Style.ForeColor = Color.Red
                         Dgw_V.Rows(I).Cells(WS).Style.Font = New Font("宋体", 9, Drawing.FontStyle.Bold)
                     End If
