@@ -11,7 +11,7 @@ Partial Public Class Fm_data
         Dim i, j, x, y, z, c, s, q As Integer
         ' kl(7) gives eight columns: issue, red balls, blue ball, group, then the gaps for A to D.
         Dim kl(7) As DataGridViewTextBoxColumn
-        Dim City() As String
+        Dim Cn_zd() As String
         Dim cl() As Integer, yl() As Integer, whu() As Integer
         Dim fz_th() As String
         For i = 0 To kl.Length - 1
@@ -38,11 +38,11 @@ Partial Public Class Fm_data
             Dgw_v.Columns(i).DefaultCellStyle.ForeColor = System.Drawing.Color.Gray
         Next
         '设行列对应 ------------------------
-        City = {"分组", "A 组 [04 08 12 16]", "B 组 [01 05 09 13]", "C 组 [02 06 10 14]", "D 组 [03 07 11 15]"}
-        ' Column i takes City(i - 3), so column 3 holds the group label and columns 4 to 7 hold
+        Cn_zd = {"分组", "A 组 [04 08 12 16]", "B 组 [01 05 09 13]", "C 组 [02 06 10 14]", "D 组 [03 07 11 15]"}
+        ' Column i takes Cn_zd(i - 3), so column 3 holds the group label and columns 4 to 7 hold
         ' groups A to D, matching the index k + 4 below.
         For i = 3 To Dgw_v.ColumnCount - 1
-            Dgw_v.Columns(i).HeaderText = City(i - 3)
+            Dgw_v.Columns(i).HeaderText = Cn_zd(i - 3)
         Next
         Me.Update()
         '----------------------[ i I指向城市 j 控制行效果 ]------------
@@ -158,7 +158,7 @@ Partial Public Class Fm_data
         Dgw_v.ColumnCount = 0     'datadridview 的列数
         ' Eight headers for eight columns, where the last one only holds the hint and gets no data
         ' or width.
-        Dim len As String() = {"蓝球号码", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
+        Dim Cn_zd As String() = {"蓝球号码", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
                                "当前连出", "开出频率", "[提醒:可点表格列头排序]"}
         Dim i, j As Integer
         Dim z As Integer = 0
@@ -169,7 +169,7 @@ Partial Public Class Fm_data
         For i = 0 To kl.Length - 1
             kl(i) = New DataGridViewTextBoxColumn
             Dgw_v.Columns.Add(kl(i)) 'datagridview 添加新的列
-            Dgw_v.Columns(i).HeaderText = len(i)      '频率列标头
+            Dgw_v.Columns(i).HeaderText = Cn_zd(i)      '频率列标头
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         Next
         Dgw_v.Columns(0).DefaultCellStyle.BackColor = System.Drawing.Color.Bisque
@@ -255,7 +255,7 @@ Partial Public Class Fm_data
     Private Sub S_zs_ncw_h()
         Dgw_v.RowCount = 0        '显示的行数
         Dgw_v.ColumnCount = 0     'datadridview 的列数
-        Dim len As String() = {"蓝球号尾", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
+        Dim Cn_zd As String() = {"蓝球号尾", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
                                "当前连出", "开出频率", "[提醒:可点表格列头排序]"}
         Dim i, j, x, y As Integer
         Dim z As Integer = 0
@@ -267,7 +267,7 @@ Partial Public Class Fm_data
             kl(i) = New DataGridViewTextBoxColumn
             Dgw_v.Columns.Add(kl(i)) 'datagridview 添加新的列
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
-            Dgw_v.Columns(i).HeaderText = len(i)      '频率列标头
+            Dgw_v.Columns(i).HeaderText = Cn_zd(i)      '频率列标头
         Next
         Dgw_v.Columns(0).DefaultCellStyle.BackColor = System.Drawing.Color.Bisque
         Dgw_v.Columns(0).DefaultCellStyle.ForeColor = System.Drawing.Color.Blue
@@ -350,7 +350,7 @@ Partial Public Class Fm_data
     Private Sub S_TJ_fzu_h()
         Dgw_v.RowCount = 0        '显示的行数
         Dgw_v.ColumnCount = 0     'datadridview 的列数
-        Dim len As String() = {"蓝球分组", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
+        Dim Cn_zd As String() = {"蓝球分组", "出现次数", "最大遗漏", "当前遗漏", "最大连出", _
                                "当前连出", "开出频率", "[提醒:可点表格列头排序]"}
         Dim i, j, x As Integer
         Dim kl(7) As DataGridViewTextBoxColumn
@@ -362,7 +362,7 @@ Partial Public Class Fm_data
             kl(i) = New DataGridViewTextBoxColumn
             Dgw_v.Columns.Add(kl(i)) 'datagridview 添加新的列
             Dgw_v.Columns(i).DefaultCellStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
-            Dgw_v.Columns(i).HeaderText = len(i)      '频率列标头
+            Dgw_v.Columns(i).HeaderText = Cn_zd(i)      '频率列标头
         Next
         Dgw_v.Columns(0).DefaultCellStyle.BackColor = System.Drawing.Color.Bisque
         Dgw_v.Columns(0).DefaultCellStyle.ForeColor = System.Drawing.Color.Blue
