@@ -238,7 +238,7 @@ Partial Public Class Fm_data
         Dim SA(9) As Integer
         SAT = 0
         For I = 0 To SA.Length - 1      '数组定位置
-            SA(I) = (I + 3).ToString
+            SA(I) = I + 3
         Next
         Dim HS As String = "245674546345697785256787993356315468974589748324572541548776560254876457658685458935594456896565692458973897456854135679442157968375"
         Dim SS As String = ""
@@ -371,7 +371,7 @@ Partial Public Class Fm_data
         SAT = 0             '变量初始化
         Dim SA(8) As Integer
         For I = 0 To SA.Length - 1      '数组定位置
-            SA(I) = (I + 1).ToString
+            SA(I) = I + 1
         Next
         Dim HS As String = "96565624546989738469697933468978356454897459785251248567974278522455678793897525944568782656924942547"
         Dim SS As String = ""
