@@ -17,12 +17,10 @@ Partial Public Class Fm_data
         Dim hao_ma_d() As String = {"", "①", "②", "③", "④", "⑤", "⑥", "⑦", "⑧", "⑨", "⑩"}
         Dim duan_s As Integer
         Dim duan_ff As Integer
-        Dim yu_e_max As Integer                    '开奖总行数的
         Dim yu_x As Integer
         Dim duanshu As Integer                        '开的段数
         Dim i_jrk As Integer                          '计入库的序号
         Dim i_jrsk As Integer                         '计入数组的序号
-        Dim jilu_h As Integer                        '存放记录行号
         Dim k_s As Integer
         Dim p_g As Integer
 
@@ -210,7 +208,6 @@ Partial Public Class Fm_data
         Dim j As Integer
         Dim k_qh_z As Integer                     '开奖总期数
         Dim duan_s As Integer
-        Dim yu_jl_max As Integer                    '开奖总行数的
         Dim yu_x As Integer
         Dim i_jrk As Integer                          '计入库的序号
         Dim i_jrsk As Integer                         '计入数组的序号
@@ -403,7 +400,6 @@ Partial Public Class Fm_data
         Dim j As Integer
         Dim k_qh_z As Integer                     '开奖总期数
         Dim duan_s As Integer
-        Dim yu_jl_max As Integer                    '开奖总行数的
         Dim yu_x As Integer
         Dim i_jrk As Integer                          '计入库的序号
         Dim i_jrsk As Integer                         '计入数组的序号
