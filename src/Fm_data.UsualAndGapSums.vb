@@ -1,5 +1,4 @@
 Option Compare Text
-Imports System.Data.OleDb
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
@@ -26,7 +25,7 @@ Partial Public Class Fm_data
         C_zx(24) = "10100" : C_zx(25) = "10110" : C_zx(26) = "10111" : C_zx(27) = "11001" : C_zx(28) = "11010" : C_zx(29) = "11011"
         C_zx(30) = "11101" : C_zx(31) = "10101"
 
-        Dim G_max, G_min, C_qishu, G_q, S_hm, S_hm_qt, B, X, ks_kj As String, N_sj, N_sj_q As Integer
+        Dim S_hm, S_hm_qt, B, ks_kj As String, N_sj As Integer
         For k = 2 To Dgw_v.ColumnCount - 1 : Dgw_v.Columns(k).HeaderText = C_title(k - 2) : Next
         ' Takes the width left after the first two columns, less one pixel per column, and splits
         ' it across the statistic columns. The next loop applies it only to the even-indexed
@@ -40,8 +39,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(5).DividerWidth = 1 : Dgw_v.Columns(12).DividerWidth = 1 : Dgw_v.Columns(15).DividerWidth = 1
         Dgw_v.Columns(18).DividerWidth = 1
         Dim W_m, W_a, W_h, W_ks As Integer
-        Dim Sum, H_wz As Integer
-        Dim Zx_bm As String
+        Dim Sum As Integer
         '定义局部变量，并赋初值
         W_h = 0 : N_sj = 0
         Bar.Value = 0 : Bar.Visible = True
@@ -197,8 +195,8 @@ Partial Public Class Fm_data
     ''' </summary>
     Private Sub S_TJ_weiylHe(ByVal w As Integer, ByVal hw As Integer) '---尾+龙和,w=1:值和-尾和tj1=1:十和查找，其它：求真正尾和
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, k, s, W_h, W_ch, m_e, W_s, W_qs, W_mg As Integer, Bar_max As Integer
-        Dim W_ks, W_a As Integer
+        Dim i, j, k, s, W_h, W_ch, m_e, W_s, W_qs, W_mg As Integer
+        Dim W_ks As Integer
         W_h = 0 : W_ch = 0
         ' W_h is the last label index, for 15, 20, 15 and 6 combinations when w is 2, 3, 4 and 5.
         ' The columns are period, numbers, the combinations and 重出.
@@ -217,7 +215,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(1).DividerWidth = 1 : Dgw_v.Columns(0).DefaultCellStyle.BackColor = Color.PaleTurquoise : Dgw_v.Columns(1).DefaultCellStyle.BackColor = Color.Bisque
         Dgw_v.Columns(Dgw_v.ColumnCount - 1).DefaultCellStyle.BackColor = Color.LightBlue
         Dgw_v.Columns(0).HeaderText = "期号" : Dgw_v.Columns(1).HeaderText = "红球开奖"
-        Dim Wylh_l(W_h), W_zh As String
+        Dim Wylh_l(W_h) As String
         If w = 2 Then
             ' Labels are ball positions in ascending order, e.g. "1+2". The fill loops below
             ' enumerate combinations in the same order, so cells line up with headers.
@@ -282,7 +280,7 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
 
-        Dim C_qishu, G_q, S_hm As String, Q_L(33) As Integer
+        Dim C_qishu, S_hm As String, Q_L(33) As Integer
         S_hm = "" : C_qishu = "" : W_mg = 0
         ' Starting gap counts for balls 1 to 33, used before the first row of Dgw_d; index 0 is
         ' unused.
