@@ -25,7 +25,7 @@ Partial Public Class Fm_data
         C_zx(24) = "10100" : C_zx(25) = "10110" : C_zx(26) = "10111" : C_zx(27) = "11001" : C_zx(28) = "11010" : C_zx(29) = "11011"
         C_zx(30) = "11101" : C_zx(31) = "10101"
 
-        Dim S_hm, S_hm_qt, B, ks_kj As String, N_sj As Integer
+        Dim S_hm, S_hm_qt, B As String, N_sj As Integer
         For k = 2 To Dgw_v.ColumnCount - 1 : Dgw_v.Columns(k).HeaderText = C_title(k - 2) : Next
         ' Takes the width left after the first two columns, less one pixel per column, and splits
         ' it across the statistic columns. The next loop applies it only to the even-indexed
@@ -45,12 +45,12 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True
         ' The bar steps once per 100 rows, so 250 rows give a maximum of 3.
         Bar.Maximum = Int(Dgw_v.RowCount / 100) + 1
-        S_hm = "" : S_hm_qt = "" : ks_kj = ""
+        S_hm = "" : S_hm_qt = ""
         ' The loop bound is read once, so the two rows appended after the loop are never parsed as
         ' draws.
         For k = 0 To Dgw_v.RowCount - 1
             N_sj = N_sj + 1
-            S_hm = Dgw_v.Rows(k).Cells(1).Value : S_hm_qt = "" : ks_kj = ""
+            S_hm = Dgw_v.Rows(k).Cells(1).Value : S_hm_qt = ""
             If k > 0 Then
                 ' The previous row is read only when its number text is non-empty; otherwise
                 ' F_slant gets an empty previous draw.
@@ -60,7 +60,7 @@ Partial Public Class Fm_data
             End If
             ' Numbers are read as two digits every three characters, e.g. "03 07 12 19 25 33".
             ' R_wz has six slots.
-            Dim R_wz(5), R_u(5) As Integer
+            Dim R_wz(5) As Integer
             ' W_h seeds the largest neighbour gap. Sum = 33 seeds the smallest, which no gap can
             ' exceed.
             W_h = 0 : Sum = 33
@@ -68,11 +68,6 @@ Partial Public Class Fm_data
             For i = 1 To S_hm.Length Step 3
                 W_m = Val(Mid(S_hm, i, 2))
                 W_h = W_h + 1 : R_wz(W_h - 1) = W_m
-            Next
-            W_h = 0
-            For i = 1 To S_hm_qt.Length Step 3
-                W_a = Val(Mid(S_hm_qt, i, 2))
-                W_h = W_h + 1 : R_u(W_h - 1) = W_a
             Next
             Dim Suoyin(20) As Integer
             W_h = 0
@@ -136,7 +131,6 @@ Partial Public Class Fm_data
                 Else
                     W_m = 0
                 End If
-                ks_kj = ks_kj & W_m.ToString
             Next
             Suoyin(13) = W_h
             W_h = 0 : B = ""
