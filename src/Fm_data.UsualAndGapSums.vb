@@ -39,7 +39,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(5).DividerWidth = 1 : Dgw_v.Columns(12).DividerWidth = 1 : Dgw_v.Columns(15).DividerWidth = 1
         Dgw_v.Columns(18).DividerWidth = 1
         Dim W_m, W_a, W_h, W_ks As Integer
-        Dim Sum As Integer
+        Dim W_min As Integer
         '定义局部变量，并赋初值
         W_h = 0 : N_sj = 0
         Bar.Value = 0 : Bar.Visible = True
@@ -61,9 +61,9 @@ Partial Public Class Fm_data
             ' Numbers are read as two digits every three characters, e.g. "03 07 12 19 25 33".
             ' R_wz has six slots.
             Dim R_wz(5) As Integer
-            ' W_h seeds the largest neighbour gap. Sum = 33 seeds the smallest, which no gap can
+            ' W_h seeds the largest neighbour gap. W_min = 33 seeds the smallest, which no gap can
             ' exceed.
-            W_h = 0 : Sum = 33
+            W_h = 0 : W_min = 33
             '下面分解红球号码为数组
             For i = 1 To S_hm.Length Step 3
                 W_m = Val(Mid(S_hm, i, 2))
@@ -78,11 +78,11 @@ Partial Public Class Fm_data
                     If j - i = 1 Then
                         W_a = R_wz(j) - R_wz(i)
                         If W_a >= W_h Then W_h = W_a
-                        If W_a <= Sum Then Sum = W_a
+                        If W_a <= W_min Then W_min = W_a
                     End If
                 Next
             Next
-            Suoyin(15) = W_h : Suoyin(16) = Sum
+            Suoyin(15) = W_h : Suoyin(16) = W_min
             Suoyin(0) = KFun.F_AC(S_hm, 1, 6)
             ' Span and the neighbour gaps assume the numbers are stored in ascending order.
             Suoyin(1) = R_wz(5) - R_wz(0)
