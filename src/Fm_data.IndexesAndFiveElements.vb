@@ -1,5 +1,4 @@
 Option Compare Text
-Imports System.Data.OleDb
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
