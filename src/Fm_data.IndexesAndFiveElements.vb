@@ -192,7 +192,7 @@ Partial Public Class Fm_data
         Next
         ' Here h counts valid draws and t counts shown rows, the reverse of S_zs_ToHeart.
         Dim Q As Integer = 0, k As Integer = 0, t As Integer = 0, j As Integer = 0, h As Integer = 0, m As Integer = 0, pb As Integer = 0
-        Dim kjh As String = "", wx As String = "", MM As String = ""
+        Dim qihao As String = "", kjhm As String = "", MM As String = ""
         Dim q_j(4) As Integer, q_m(4) As Integer, q_h(4) As Integer, q_t(4) As Integer, q_s(4) As Integer, q_Y(4) As Integer
         Dim y_j(4) As Integer, y_m(4) As Integer, y_h(4) As Integer, y_t(4) As Integer, y_s(4) As Integer, y_Y(4) As Integer
         Dim M_j(4) As Integer, M_m(4) As Integer, M_h(4) As Integer, M_t(4) As Integer, M_s(4) As Integer, M_Y(4) As Integer
@@ -243,13 +243,13 @@ Partial Public Class Fm_data
         Dim M_wx() As Integer
         For i = 0 To Dgw_d.RowCount - 1
             m = m + 1
-            kjh = "" : wx = "" : MM = ""
+            qihao = "" : kjhm = "" : MM = ""
             If Not Dgw_d.Rows(i).Cells(1).Value.ToString = Nothing Then
                 h = h + 1
-                kjh = Dgw_d.Rows(i).Cells(0).Value
-                wx = Dgw_d.Rows(i).Cells(1).Value
-                ReDim M_wx(5) : M_wx = KFun.F_WX(wx, 6, 0)
-                MM = KFun.F_WX(wx, 6, 1)
+                qihao = Dgw_d.Rows(i).Cells(0).Value
+                kjhm = Dgw_d.Rows(i).Cells(1).Value
+                ReDim M_wx(5) : M_wx = KFun.F_WX(kjhm, 6, 0)
+                MM = KFun.F_WX(kjhm, 6, 1)
                 ' Each group's longest gap is taken before the reset, as in S_zs_ToHeart.
                 If q_j(M_wx(0)) >= M_j(M_wx(0)) Then M_j(M_wx(0)) = q_j(M_wx(0))
                 If q_m(M_wx(1)) >= M_m(M_wx(1)) Then M_m(M_wx(1)) = q_m(M_wx(1))
@@ -270,7 +270,7 @@ Partial Public Class Fm_data
                 Next
                 If h > (Q - k) Then
                     t = t + 1
-                    Dgw_v.Rows.Add(kjh, wx, MM)
+                    Dgw_v.Rows.Add(qihao, kjhm, MM)
                     For j = 0 To 4
                         If q_j(j) = 0 Then
                             y_j(j) = y_j(j) + 1
