@@ -1,8 +1,5 @@
 Option Compare Text
 
-Imports System.Windows.Forms.DataGridView
-Imports System.Windows.Forms.DataGridColumnStyle
-
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
