@@ -433,11 +433,9 @@ Partial Public Class Fm_data
                 '-----------------
                 Dim qzh(4) As Integer
                 Dim hm As Integer
-                Dim num0 As Integer
-                num0 = qm1.Length
                 ' The number of values read follows the string length, and a 17-character draw
                 ' yields six.
-                For j = 1 To num0 Step 3
+                For j = 1 To qm1.Length Step 3
                     hm = Val(Mid(qm1, j, 2))
                     If hm Mod 2 = 1 Then
                         qzh(0) = qzh(0) + 1
