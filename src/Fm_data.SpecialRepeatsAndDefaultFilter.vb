@@ -106,11 +106,9 @@ Partial Public Class Fm_data
                 '***********************************
                 '开始计算各项值
                 Dim KCa(4) As Integer
-                Dim CE As Integer
-                CE = C_jg.Length
                 ' Results are two-digit numbers separated by spaces, such as "03 14 15 22 27 31".
                 ' Position 2, 5, 8 and so on is each number's units digit.
-                For J = 2 To CE Step 3
+                For J = 2 To C_jg.Length Step 3
                     Dim T_num As Integer
                     T_num = Val(Mid(C_jg, J, 1))
                     ''A尾5小
