@@ -248,15 +248,10 @@ Partial Public Class Fm_data
         Dim nNums(32) As Integer
         Dim nNum_s As String = ""
         Dim Kaijiang_s As String = ""
-        Dim HongLast As String
 
         For i = 0 To Dgw_d.RowCount - 1
             nW_xiangling = 0
             nHao_C = nHao_C + 1
-
-            If i > 0 Then
-                If Dgw_d.Rows(i - 1).Cells(1).Value.ToString <> vbNullString Then HongLast = Dgw_d.Rows(i - 1).Cells(1).Value
-            End If
 
             If Dgw_d.Rows(i).Cells(1).Value.ToString <> vbNullString Then
                 nHao_L = nHao_L + 1
