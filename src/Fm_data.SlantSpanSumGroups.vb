@@ -355,7 +355,7 @@ Partial Public Class Fm_data
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
         Dim i, j, nStart As Integer
         Dim Dgw_vC(8) As DataGridViewTextBoxColumn
-        Dim nHeZhi As Integer
+        Dim nFenzu As Integer
 
         For i = 0 To Dgw_vC.Length - 1
             Dgw_vC(i) = New DataGridViewTextBoxColumn
@@ -401,8 +401,8 @@ Partial Public Class Fm_data
 
         Dim sFenzu_s As String() = {"A", "B", "C", "D", "E"}
 
-        Dim nQi_c, nQi_l, nHangO_L, nHangO_C, nHaoma_L, nHaoma_C As Integer
-        nQi_c = 0 : nQi_l = 0 : nHeZhi = 0 : nHangO_L = 0 : nHangO_C = 0 : nHaoma_L = 0 : nHaoma_C = 0
+        Dim nHeZhi, nQi_l, nHangO_L, nHangO_C, nHaoma_L, nHaoma_C As Integer
+        nHeZhi = 0 : nQi_l = 0 : nFenzu = 0 : nHangO_L = 0 : nHangO_C = 0 : nHaoma_L = 0 : nHaoma_C = 0
 
         ' This routine counts and reads draws from Fm_main.Dgw_d, not from this form's Dgw_d.
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
@@ -425,9 +425,9 @@ Partial Public Class Fm_data
         For i = 0 To Fm_main.Dgw_d.RowCount - 1
             nHaoma_C = nHaoma_C + 1
             Dim NumStr, Kaijiang_s As String
-            NumStr = "" : Kaijiang_s = "" : nQi_c = 0
+            NumStr = "" : Kaijiang_s = "" : nHeZhi = 0
             If Fm_main.Dgw_d.Rows(i).Cells(1).Value.ToString <> vbNullString Then
-                nHangO_L = nHangO_L + 1 : nQi_c = 0
+                nHangO_L = nHangO_L + 1 : nHeZhi = 0
 
                 NumStr = Fm_main.Dgw_d.Rows(i).Cells(0).Value
                 Kaijiang_s = Fm_main.Dgw_d.Rows(i).Cells(1).Value
@@ -436,13 +436,13 @@ Partial Public Class Fm_data
                 ' The draw is read as two-digit numbers one separator apart. Example: "01 02 03 04
                 ' 05 06" sums to 21.
                 For j = 1 To si Step 3
-                    nQi_c = nQi_c + Val(Mid(Kaijiang_s, j, 2))
+                    nHeZhi = nHeZhi + Val(Mid(Kaijiang_s, j, 2))
                 Next
 
                 ' The group index selects from sFenzu_s and nFenzu_YL, so it must be 0 to 4.
-                nHeZhi = KFun.F_heDuan(Kaijiang_s)
-                If nFenzu_YL(nHeZhi) >= nJG_max_ssq(nHeZhi) Then nJG_max_ssq(nHeZhi) = nFenzu_YL(nHeZhi)
-                nFenzu_YL(nHeZhi) = KM
+                nFenzu = KFun.F_heDuan(Kaijiang_s)
+                If nFenzu_YL(nFenzu) >= nJG_max_ssq(nFenzu) Then nJG_max_ssq(nFenzu) = nFenzu_YL(nFenzu)
+                nFenzu_YL(nFenzu) = KM
 
                 For j = 0 To nFenzu_YL.Length - 1
                     If nFenzu_YL(j) <> KM Then
@@ -456,7 +456,7 @@ Partial Public Class Fm_data
                 ' a row.
                 If nHangO_L > (nQi_l - nStart) Then
                     nHangO_C = nHangO_C + 1
-                    Dgw_v.Rows.Add(NumStr, Kaijiang_s, nQi_c, sFenzu_s(nHeZhi)) '写入开奖号码
+                    Dgw_v.Rows.Add(NumStr, Kaijiang_s, nHeZhi, sFenzu_s(nFenzu)) '写入开奖号码
                     For j = 0 To (nFenzu_YL.Length - 1)
                         If nFenzu_YL(j) = 0 Then
                             nNums_ssq(j) = nNums_ssq(j) + 1 '统计次数
