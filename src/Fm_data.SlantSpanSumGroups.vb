@@ -432,10 +432,9 @@ Partial Public Class Fm_data
                 NumStr = Fm_main.Dgw_d.Rows(i).Cells(0).Value
                 Kaijiang_s = Fm_main.Dgw_d.Rows(i).Cells(1).Value
 
-                Dim si As Integer = Kaijiang_s.Length()
                 ' The draw is read as two-digit numbers one separator apart. Example: "01 02 03 04
                 ' 05 06" sums to 21.
-                For j = 1 To si Step 3
+                For j = 1 To Kaijiang_s.Length() Step 3
                     nHeZhi = nHeZhi + Val(Mid(Kaijiang_s, j, 2))
                 Next
 
