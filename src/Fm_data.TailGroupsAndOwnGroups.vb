@@ -1,12 +1,5 @@
 Option Compare Text
 
-Imports System.Drawing
-Imports System.Drawing.Drawing2D
-Imports System.Windows.Forms.DataGridView
-Imports System.Windows.Forms
-Imports System.ComponentModel
-Imports System.Data.SqlClient
-
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
