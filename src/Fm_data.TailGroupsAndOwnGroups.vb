@@ -228,9 +228,9 @@ Partial Public Class Fm_data
         bazc = "02 06 10 11 19 21 25"
         bazd = "01 02 04 05 06 07 08 09 10 11 12 14 19 20 21 25 30"
         bwei = ""
-        ' The names are shifted: baiqk counts group A, bza group B, bzb group C and bzc group D.
+        ' azq_cs(n) counts the draws whose azq is n; bzq_cs, czq_cs and dzq_cs do the same for B to D.
         ' Each index is the number of balls that fell in the group, from 0 to 6.
-        Dim bCfenleiqueshu(5) As Integer, baiqk(6) As Integer, bza(6) As Integer, bzb(6) As Integer, bzc(6) As Integer
+        Dim bCfenleiqueshu(5) As Integer, azq_cs(6) As Integer, bzq_cs(6) As Integer, czq_cs(6) As Integer, dzq_cs(6) As Integer
         ' bscqsl has 13 slots because the length of the F_lingHao result is not bounded here. Only
         ' slots 0 to 6 appear in the summary.
         Dim bscqsl(12) As Integer
@@ -266,10 +266,10 @@ Partial Public Class Fm_data
                         If Mid(buwxh, k, 2) = Mid(bbssz, ia, 2) Then sczqsl = sczqsl + 1
                     Next
                 Next
-                baiqk(azq) = baiqk(azq) + 1
-                bza(bzq) = bza(bzq) + 1
-                bzb(czq) = bzb(czq) + 1
-                bzc(dzq) = bzc(dzq) + 1
+                azq_cs(azq) = azq_cs(azq) + 1
+                bzq_cs(bzq) = bzq_cs(bzq) + 1
+                czq_cs(czq) = czq_cs(czq) + 1
+                dzq_cs(dzq) = dzq_cs(dzq) + 1
                 bscqsl(sczqsl) = bscqsl(sczqsl) + 1
 
                 '判断总体正误
@@ -345,11 +345,11 @@ Partial Public Class Fm_data
         Next
 
         baza = "" : bazb = "" : bazc = "" : bazd = ""
-        For i = 0 To baiqk.Length - 1
-            baza = baza & "【" & i.ToString & "】" & baiqk(i).ToString.PadLeft(4) & "  " & Format(baiqk(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
-            bazb = bazb & "【" & i.ToString & "】" & bza(i).ToString.PadLeft(4) & "  " & Format(bza(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
-            bazc = bazc & "【" & i.ToString & "】" & bzb(i).ToString.PadLeft(4) & "  " & Format(bzb(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
-            bazd = bazd & "【" & i.ToString & "】" & bzc(i).ToString.PadLeft(4) & "  " & Format(bzc(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
+        For i = 0 To azq_cs.Length - 1
+            baza = baza & "【" & i.ToString & "】" & azq_cs(i).ToString.PadLeft(4) & "  " & Format(azq_cs(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
+            bazb = bazb & "【" & i.ToString & "】" & bzq_cs(i).ToString.PadLeft(4) & "  " & Format(bzq_cs(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
+            bazc = bazc & "【" & i.ToString & "】" & czq_cs(i).ToString.PadLeft(4) & "  " & Format(czq_cs(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
+            bazd = bazd & "【" & i.ToString & "】" & dzq_cs(i).ToString.PadLeft(4) & "  " & Format(dzq_cs(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
             bwei = bwei & "【" & i.ToString & "】" & bscqsl(i).ToString.PadLeft(4) & "  " & Format(bscqsl(i) / CDbl(m) * 100, "0").PadLeft(3) & "%" & vbCrLf
 
         Next
