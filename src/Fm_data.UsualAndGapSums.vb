@@ -1,5 +1,4 @@
 Option Compare Text
-Imports System.Data.OleDb
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
@@ -26,7 +25,7 @@ Partial Public Class Fm_data
         C_zx(24) = "10100" : C_zx(25) = "10110" : C_zx(26) = "10111" : C_zx(27) = "11001" : C_zx(28) = "11010" : C_zx(29) = "11011"
         C_zx(30) = "11101" : C_zx(31) = "10101"
 
-        Dim G_max, G_min, C_qishu, G_q, S_hm, S_hm_qt, B, X, ks_kj As String, N_sj, N_sj_q As Integer
+        Dim S_hm, S_hm_qt, B As String, N_sj As Integer
         For k = 2 To Dgw_v.ColumnCount - 1 : Dgw_v.Columns(k).HeaderText = C_title(k - 2) : Next
         ' Takes the width left after the first two columns, less one pixel per column, and splits
         ' it across the statistic columns. The next loop applies it only to the even-indexed
@@ -40,19 +39,18 @@ Partial Public Class Fm_data
         Dgw_v.Columns(5).DividerWidth = 1 : Dgw_v.Columns(12).DividerWidth = 1 : Dgw_v.Columns(15).DividerWidth = 1
         Dgw_v.Columns(18).DividerWidth = 1
         Dim W_m, W_a, W_h, W_ks As Integer
-        Dim Sum, H_wz As Integer
-        Dim Zx_bm As String
+        Dim W_min As Integer
         '定义局部变量，并赋初值
         W_h = 0 : N_sj = 0
         Bar.Value = 0 : Bar.Visible = True
         ' The bar steps once per 100 rows, so 250 rows give a maximum of 3.
         Bar.Maximum = Int(Dgw_v.RowCount / 100) + 1
-        S_hm = "" : S_hm_qt = "" : ks_kj = ""
+        S_hm = "" : S_hm_qt = ""
         ' The loop bound is read once, so the two rows appended after the loop are never parsed as
         ' draws.
         For k = 0 To Dgw_v.RowCount - 1
             N_sj = N_sj + 1
-            S_hm = Dgw_v.Rows(k).Cells(1).Value : S_hm_qt = "" : ks_kj = ""
+            S_hm = Dgw_v.Rows(k).Cells(1).Value : S_hm_qt = ""
             If k > 0 Then
                 ' The previous row is read only when its number text is non-empty; otherwise
                 ' F_slant gets an empty previous draw.
@@ -62,19 +60,14 @@ Partial Public Class Fm_data
             End If
             ' Numbers are read as two digits every three characters, e.g. "03 07 12 19 25 33".
             ' R_wz has six slots.
-            Dim R_wz(5), R_u(5) As Integer
-            ' W_h seeds the largest neighbour gap. Sum = 33 seeds the smallest, which no gap can
+            Dim R_wz(5) As Integer
+            ' W_h seeds the largest neighbour gap. W_min = 33 seeds the smallest, which no gap can
             ' exceed.
-            W_h = 0 : Sum = 33
+            W_h = 0 : W_min = 33
             '下面分解红球号码为数组
             For i = 1 To S_hm.Length Step 3
                 W_m = Val(Mid(S_hm, i, 2))
                 W_h = W_h + 1 : R_wz(W_h - 1) = W_m
-            Next
-            W_h = 0
-            For i = 1 To S_hm_qt.Length Step 3
-                W_a = Val(Mid(S_hm_qt, i, 2))
-                W_h = W_h + 1 : R_u(W_h - 1) = W_a
             Next
             Dim Suoyin(20) As Integer
             W_h = 0
@@ -85,11 +78,11 @@ Partial Public Class Fm_data
                     If j - i = 1 Then
                         W_a = R_wz(j) - R_wz(i)
                         If W_a >= W_h Then W_h = W_a
-                        If W_a <= Sum Then Sum = W_a
+                        If W_a <= W_min Then W_min = W_a
                     End If
                 Next
             Next
-            Suoyin(15) = W_h : Suoyin(16) = Sum
+            Suoyin(15) = W_h : Suoyin(16) = W_min
             Suoyin(0) = KFun.F_AC(S_hm, 1, 6)
             ' Span and the neighbour gaps assume the numbers are stored in ascending order.
             Suoyin(1) = R_wz(5) - R_wz(0)
@@ -138,7 +131,6 @@ Partial Public Class Fm_data
                 Else
                     W_m = 0
                 End If
-                ks_kj = ks_kj & W_m.ToString
             Next
             Suoyin(13) = W_h
             W_h = 0 : B = ""
@@ -197,8 +189,8 @@ Partial Public Class Fm_data
     ''' </summary>
     Private Sub S_TJ_weiylHe(ByVal w As Integer, ByVal hw As Integer) '---尾+龙和,w=1:值和-尾和tj1=1:十和查找，其它：求真正尾和
         Dgw_v.RowCount = 0 : Dgw_v.ColumnCount = 0
-        Dim i, j, k, s, W_h, W_ch, m_e, W_s, W_qs, W_mg As Integer, Bar_max As Integer
-        Dim W_ks, W_a As Integer
+        Dim i, j, k, s, W_h, W_ch, m_e, W_s, W_qs, W_mg As Integer
+        Dim W_ks As Integer
         W_h = 0 : W_ch = 0
         ' W_h is the last label index, for 15, 20, 15 and 6 combinations when w is 2, 3, 4 and 5.
         ' The columns are period, numbers, the combinations and 重出.
@@ -217,7 +209,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(1).DividerWidth = 1 : Dgw_v.Columns(0).DefaultCellStyle.BackColor = Color.PaleTurquoise : Dgw_v.Columns(1).DefaultCellStyle.BackColor = Color.Bisque
         Dgw_v.Columns(Dgw_v.ColumnCount - 1).DefaultCellStyle.BackColor = Color.LightBlue
         Dgw_v.Columns(0).HeaderText = "期号" : Dgw_v.Columns(1).HeaderText = "红球开奖"
-        Dim Wylh_l(W_h), W_zh As String
+        Dim Wylh_l(W_h) As String
         If w = 2 Then
             ' Labels are ball positions in ascending order, e.g. "1+2". The fill loops below
             ' enumerate combinations in the same order, so cells line up with headers.
@@ -282,7 +274,7 @@ Partial Public Class Fm_data
         Bar.Value = 0 : Bar.Visible = True
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
 
-        Dim C_qishu, G_q, S_hm As String, Q_L(33) As Integer
+        Dim C_qishu, S_hm As String, Q_L(33) As Integer
         S_hm = "" : C_qishu = "" : W_mg = 0
         ' Starting gap counts for balls 1 to 33, used before the first row of Dgw_d; index 0 is
         ' unused.
