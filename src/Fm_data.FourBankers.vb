@@ -1,7 +1,6 @@
 Option Compare Text
 Option Strict Off
 Option Explicit On
-Imports System.Math
 
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form

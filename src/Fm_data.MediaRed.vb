@@ -1,5 +1,4 @@
 Option Compare Text
-Imports System.Math
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 

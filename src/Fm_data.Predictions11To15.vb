@@ -2,8 +2,6 @@ Option Compare Text
 Option Strict Off
 Option Explicit On
 
-Imports System.ComponentModel
-
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 

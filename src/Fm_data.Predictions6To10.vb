@@ -1,7 +1,4 @@
 Option Compare Text
-Imports System.Data.OleDb
-Imports Microsoft.VisualBasic
-Imports System.math
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
