@@ -121,7 +121,7 @@ Partial Public Class Fm_data
     Private Function F_DefaultHangLie(ByVal strw0 As String, ByVal strw1 As String)
         Dim n, m As Integer
         Dim z_drgs, intQS As Integer
-        Dim strs1, strsc1, Str1, Str2, strss1, strss2 As String
+        Dim Str1, Str2, strss1 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
         n = 0 : intQS = 0
@@ -258,7 +258,7 @@ Partial Public Class Fm_data
     Private Function F_DefaultLuoX(ByVal strw0 As String, ByVal strw1 As String)
         Dim n, m As Integer
         Dim z_drgs, intQS As Integer
-        Dim strs1, strsc1, Str1, Str2, strss1, strss2 As String
+        Dim Str1, Str2, strss1 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
         n = 0 : intQS = 0
@@ -416,7 +416,7 @@ Partial Public Class Fm_data
     ''' separated by spaces.
     ''' </summary>
     Function F_JH_killb(ByVal lstb As String)
-        Dim z_drgs, n As Integer
+        Dim z_drgs As Integer
         Dim strF1, str_drgs, str_cnt As String
         strF1 = ""
         z_drgs = 0
@@ -454,7 +454,7 @@ Partial Public Class Fm_data
         Return Trim(str_drgs)
     End Function
     Public Function F_JH_k3blue(ByVal strf As String, ByVal lstb As String)
-        Dim b_tmp, z, w As Integer
+        Dim z, w As Integer
         Dim cntnum As Integer = 0
         ' The three groups together hold 01 to 16 exactly once.
         Dim strT(2) As String

@@ -37,7 +37,6 @@ Partial Public Class Fm_data
         ' The grid has 12 columns: the period, the red balls, then five pairs of prediction and
         ' check columns.
         Dim Aa3(11) As DataGridViewTextBoxColumn
-        Dim Bt As String
 
         For N1 = 0 To Aa3.Length - 1
             Aa3(N1) = New DataGridViewTextBoxColumn()
@@ -55,7 +54,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(0).HeaderText = "期号"
         Dgw_v.Columns(1).HeaderText = "红球开奖"
 
-        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2, Wo3, Ytt(9) As String, Xtt2 As String = ""
+        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2, Ytt(9) As String, Xtt2 As String = ""
         '标题行   	 
         Xtt(0) = "通杀码"
         Xtt(1) = "杀首码"
@@ -118,7 +117,7 @@ Partial Public Class Fm_data
         Bar.Visible = True
         ' The bar steps once per 100 rows, so 250 rows gives a maximum of 3 and never overflows.
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
-        Dim Fg, jh, Bt2, Bq, N0 As String
+        Dim Bq As String
         Dim N1a, N2a, N3a As Integer
         Dim Ju5(4) As Integer
         Dim Ju6(4) As Integer
