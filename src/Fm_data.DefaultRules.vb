@@ -119,14 +119,14 @@ Partial Public Class Fm_data
         F_DefaultQuJian = intQS
     End Function
     Private Function F_DefaultHangLie(ByVal strw0 As String, ByVal strw1 As String)
-        Dim n, m As Integer
+        Dim m As Integer
         Dim z_drgs, intQS As Integer
-        Dim Str1, Str2, strss1 As String
+        Dim Str1, Str2 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
-        n = 0 : intQS = 0
+        intQS = 0
         m = 0
-        Str1 = "" : Str2 = "" : strss1 = ""
+        Str1 = "" : Str2 = ""
         z_drgs = 0 : Str9 = ""
         Dim xcList As New Collection
         ' Pass 1 merges every row with every column. Indexing starts at 1, so element 0 of each
@@ -256,14 +256,14 @@ Partial Public Class Fm_data
         F_DefaultHangLie = intQS
     End Function
     Private Function F_DefaultLuoX(ByVal strw0 As String, ByVal strw1 As String)
-        Dim n, m As Integer
+        Dim m As Integer
         Dim z_drgs, intQS As Integer
-        Dim Str1, Str2, strss1 As String
+        Dim Str1, Str2 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
-        n = 0 : intQS = 0
+        intQS = 0
         m = 0
-        Str1 = "" : Str2 = "" : strss1 = ""
+        Str1 = "" : Str2 = ""
         z_drgs = 0 : Str9 = ""
         m = 0
         Dim xcList As New Collection

@@ -11,19 +11,18 @@ Partial Public Class Fm_data
 
         Dim i As Integer
         Dim Iobc, Ireg, Ilie As Integer
-        Dim xYCH, xKS, ST2, XK As String
+        Dim xYCH, xKS, ST2 As String
         Dim Qhm, DM, dm1, dm2, dm3 As String
         Dim Rs As Integer
 
 
         Dim StrDan, xDan As String
-        Dim nDcnt, nICnt1, nICnt2, ilieyc, Ileyc As Integer
+        Dim nICnt1, nICnt2, ilieyc, Ileyc As Integer
         Dim ILieyc3, ILblCnt As Integer
         Dim ilieyc0 As Integer
         Dim Idan, K As Integer
 
         ilieyc = 0
-        nDcnt = 0
         ilieyc0 = 0
 
         Iobc = 0
@@ -87,7 +86,6 @@ Partial Public Class Fm_data
         xYCH = "29789589785256781594576823634275682467865842971659716322456834678465128912451587589726749752567837757273739515875897267499"
 
         DM = ""
-        XK = ""
         dm1 = "01 02 03 04 05 06"
         dm2 = "01 02 03 04 05 06"
         dm3 = "01 02 03 04 05 06"
@@ -156,11 +154,6 @@ Partial Public Class Fm_data
             ' Only the last Ireg filled rows, and rows after them up to Rs, are evaluated. For
             ' example, Iobc = 100 and Ireg = 50 start at Ileyc = 51, which is row 50.
             If Ileyc > Iobc - Ireg Then
-                If Not Dgw_d.Rows(Ilie).Cells(1).Value.ToString() = Nothing Then
-                    nDcnt = nDcnt + 1
-                End If
-
-
                 Qhm = Dgw_d.Rows(Ilie).Cells(0).Value.ToString
                 xKS = Dgw_d.Rows(Ilie).Cells(1).Value.ToString
 

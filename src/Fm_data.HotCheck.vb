@@ -14,7 +14,6 @@ Partial Public Class Fm_data
 
         Dim I, J, K, M, N As Integer
         Dim KF As Integer = 0
-        Dim AA As Integer = 0
         Dim KK As Integer = 0
         Dim BT As Integer = 0
         Dim NN As Integer = 0
@@ -115,7 +114,6 @@ Partial Public Class Fm_data
             ' Only the last J rows get output. With K = 200 filled draws and J = 50, BT must
             ' exceed 150, so rows from N = 150 are shown.
             If BT > K - J Then
-                If Dgw_d.Rows(N).Cells(1).Value.ToString <> vbNullString Then AA = AA + 1
                 ST = Dgw_d.Rows(N).Cells(0).Value.ToString
                 HQ = Dgw_d.Rows(N).Cells(1).Value.ToString
 

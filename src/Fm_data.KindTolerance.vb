@@ -8,7 +8,7 @@ Partial Public Class Fm_data
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
         Dim j, j1, j2, qs, k As Integer
-        Dim zpei, zuw, zshu, ix, sk, yu, c_zpei, zz As Integer
+        Dim zpei, zuw, zshu, ix, sk, yu, c_zpei As Integer
         Dim strjx() As String
         Dim err_Num(4), yu_Num(4), cur_Err(3), maxRy(3), cur_Rd(3), max_Rd(3) As Integer, i As Integer
         Dim C3, cs, i_hot, sx, yu_m, s_zhu, s_zhu2, s_zhu3 As Integer
@@ -87,7 +87,6 @@ Partial Public Class Fm_data
             ' ix counts rows from 1, so only the last yu of the zshu filled rows are scored. For
             ' example, zshu = 200 and yu = 50 gives rows with ix 151 to 200.
             If ix > zshu - yu Then
-                If Dgw_d.Rows(k).Cells(1).Value.ToString <> Nothing Then zz += 1
                 ' The first row keeps the default s_kill, and rows 0 to 2 keep the default s_hn,
                 ' because fewer than three earlier draws exist.
                 If k > 0 Then

@@ -8,7 +8,6 @@ Partial Public Class Fm_data
     '蓝球数据预测
     Private Sub S_YC_media_blue()
         Dim J As Integer, L1 As Integer, L2 As Integer, i As Integer
-        Dim Col_NumS As New Collection
         L2 = 0 : J = 0
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0

@@ -11,7 +11,7 @@ Partial Public Class Fm_data
         '杀的是有0数的余数比,余数规律是163成绩最好
         '2010-08-16
         '================================================================================+=============
-        Dim I, n, N2, ii, kai, dqb, jrb, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
+        Dim I, n, N2, ii, kai, dqb, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
         Dim s0, s2, Str_wq, Bzs, Bzs_w, Shld_Jhm As String
         Dim yz_z_q As Integer
 
@@ -22,7 +22,6 @@ Partial Public Class Fm_data
         n = 0
         kai = 0
         zb = 0
-        jrb = 0
         tzb = 0
         jds = 0
         qhb = 0
@@ -145,8 +144,6 @@ Partial Public Class Fm_data
             ' kai counts every row from the top, so only the last n draws and the rows after them
             ' are shown. For example, N2 = 1000 and n = 50 starts at kai 951.
             If kai > (N2 - n) Then
-                If Dgw_d.Rows(I).Cells(1).Value.ToString <> "" Then jrb = jrb + 1
-
                 s0 = Dgw_d.Rows(I).Cells(0).Value.ToString '期数
                 s2 = Dgw_d.Rows(I).Cells(1).Value.ToString
 

@@ -303,7 +303,6 @@ Partial Public Class Fm_data '双色球数据管理
         Dim a, c, y, x, bcs As Integer
         Dim bjs As Integer = 0
         Dim cnt_lr As Integer = 0
-        Dim cnt_al As Integer = 0
         Dim i As Integer = 0
         Dim full As Integer = 0
         Dim lh_cnt As Integer = 0
@@ -385,7 +384,6 @@ Partial Public Class Fm_data '双色球数据管理
             ' filled rows are contiguous from row 0. For example, 200 filled rows with 50 selected
             ' gives rows 150 to 200, where row 200 is the empty pending draw.
             If i > bjs - cnt_lr Then
-                If Dgw_d.Rows(x).Cells(1).Value.ToString <> Nothing Then cnt_al += 1
                 ' Only the three draws before row x feed the rules, never row x itself. For x of 2
                 ' or less, the str_lst left from the previous pass is reused, starting with the
                 ' literal.

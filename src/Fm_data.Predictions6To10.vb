@@ -10,15 +10,13 @@ Partial Public Class Fm_data
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
 
-        Dim Ai, Bi, Zr, Wr, Wr1, N1, n2, n3, N4, N5, N6, N7, N8 As Integer
+        Dim Ai, Bi, Zr, Wr, N1, n2, n3, N4, N7, N8 As Integer
         Zr = 0 '最后一行号
         Wr = 0 '遍历数据中实开的行数
         N1 = 0 'i
         N2 = 0
         N3 = 0
         N4 = 0
-        N5 = 0
-        N6 = 0
         N7 = 0
 
 
@@ -54,7 +52,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(0).HeaderText = "期号"
         Dgw_v.Columns(1).HeaderText = "红球开奖"
 
-        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2, Ytt(9) As String, Xtt2 As String = ""
+        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2 As String, Xtt2 As String = ""
         '标题行   	 
         Xtt(0) = "通杀码"
         Xtt(1) = "杀首码"
@@ -124,7 +122,6 @@ Partial Public Class Fm_data
         Dim Ju7(4) As Integer
         Dim Ju8(4) As Integer
         Dim Ju9(4) As Integer
-        Dim Iu = 0
         Dim Ju10(3) As Integer
         Dim YuCe() As String
 
@@ -138,9 +135,6 @@ Partial Public Class Fm_data
             ' Only the last N2h drawn rows are processed. For example, N2Q = 100 and N2h = 50
             ' starts at Wr = 51.
             If Wr > N2Q - N2h Then '小于50行
-                If Dgw_d.Rows(N1).Cells(1).Value.ToString <> Nothing Then
-                    Wr1 = Wr1 + 1
-                End If
                 Wq1 = Dgw_d.Rows(N1).Cells(0).Value.ToString
                 Wq2 = Dgw_d.Rows(N1).Cells(1).Value.ToString
                 If N1 > 0 Then

@@ -9,7 +9,6 @@ Partial Public Class Fm_data
         Dim x, i, j, k, w, n, q As Integer
         Dim s As Integer = 0
         Dim c As Integer = 0
-        Dim h As Integer = 0
         Dim y = 0
         q = 0
         Dim gw As Integer = 0
@@ -160,13 +159,11 @@ Partial Public Class Fm_data
 
                 '组合行数据
                 'm1 3除余数
-                Dim s1_3t, s1_qu As String
+                Dim s1_3t As String
                 s1_3t = ""
-                s1_qu = ""
                 For x = 0 To A_3t.Length - 1
                     s1_3t = s1_3t & A_3t(x).ToString
                 Next
-                s1_qu = Mid(m1, 1, 2) & "/" & Mid(m1, 16, 2)
                 'm2 区间比
                 Dim Area_1 As Integer = 0, Area_2 As Integer = 0, Area_3 As Integer = 0
                 Dim sr_qu As String
@@ -388,8 +385,6 @@ Partial Public Class Fm_data
                     End If
                 Next
                 If Not Dgw_d.Rows(i).Cells(1).Value.ToString = Nothing Then
-                    '效验总期数
-                    h = h + 1
                     '统计其中有效的
                     For x = 2 To (Dgw_v.ColumnCount - 2)
                         Dgw_v.Rows(Dgw_v.RowCount - 1).Cells(x).Value = sp(x - 2)
