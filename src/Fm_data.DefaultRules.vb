@@ -391,10 +391,10 @@ Partial Public Class Fm_data
         z_drgs = 0 : intQS = 0 : z_drgs2 = 0
         Dim strC() As String = {"投注合", "大码合", "小码合", "奇码合", "偶码合", "质码合", "合码合", "大尾合", "小尾合", "奇尾合", "偶尾合", "合尾合", "质尾合", "跨度合", "间距合", "尾位积合"}
         For w = 0 To strC.Length - 1
-            w1(w) = Fm_main.F_spec_allhe(CStr(strw1), CStr(strC(w)))
+            w1(w) = Fm_main.F_spec_allhe(strw1, strC(w))
         Next
         For w = 0 To strC.Length - 1
-            w0(w) = Fm_main.F_spec_allhe(CStr(strw0), CStr(strC(w)))
+            w0(w) = Fm_main.F_spec_allhe(strw0, strC(w))
         Next
         For w = 0 To w0.Length - 1
             If w0(w) = w1(w) Then
@@ -507,7 +507,7 @@ Partial Public Class Fm_data
         str1 = Mid(strT(2), ((intb(2) - 1) * 2 + intb(2)), 2)
         str2 = str2 & str1 & " "
         str2 = Trim(str2)
-        str2 = KFun.F_Sort_blue(CStr(str2), "", 3, cntnum)
+        str2 = KFun.F_Sort_blue(str2, "", 3, cntnum)
         F_JH_k3blue = Trim(str2)
     End Function
 End Class

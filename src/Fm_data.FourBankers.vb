@@ -17,7 +17,7 @@ Partial Public Class Fm_data
 
 
         Dim StrDan, xDan As String
-        Dim nICnt1, nICnt2, ilieyc, Ileyc As Integer
+        Dim nICnt2, ilieyc, Ileyc As Integer
         Dim ILieyc3, ILblCnt As Integer
         Dim ilieyc0 As Integer
         Dim Idan, K As Integer
@@ -165,9 +165,8 @@ Partial Public Class Fm_data
                 F_JH_hot(dm1, xYCH, ST2)
 
                 StrDan = F_YCDan(dm1, dm2, dm3)
-                nICnt1 = StrDan.Length
                 Dim VArr(8) As String
-                For J = 1 To nICnt1 Step 3
+                For J = 1 To StrDan.Length Step 3
                     ' StrDan holds two-digit numbers one separator apart, so J = 1, 4, 7, 10 lands
                     ' on slots 0, 2, 4, 6. The odd slots take the check marks and slot 8 takes the
                     ' hit count.

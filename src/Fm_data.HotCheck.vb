@@ -135,10 +135,9 @@ Partial Public Class Fm_data
                 ' Even slots hold hot numbers and odd slots their marks; slot 14 gets the hit
                 ' count. There is room for seven numbers.
                 Dim SrArr_G(14) As String
-                Dim RV1 As Integer = STR_G.Length
                 ' Numbers sit three characters apart ("01 02 ..."), so I = 1, 4, 7 map to slots 0,
                 ' 2, 4.
-                For I = 1 To RV1 Step 3
+                For I = 1 To STR_G.Length Step 3
                     SrArr_G((I - 1) / 3 * 2) = Mid(STR_G, I, 2)
                 Next
 
@@ -147,10 +146,8 @@ Partial Public Class Fm_data
                     Dim MM As Integer = 0
                     ' A row with no draw yet gets no marks, so it does not count in the runs.
                     If MMM <> vbNullString And HQ <> vbNullString Then
-                        Dim MSENN As Integer = HQ.Length
-                        For I = 1 To MSENN Step 3
-                            Dim MT As String = Mid(HQ, I, 2)
-                            If MMM = MT Then MM = MM + 1
+                        For I = 1 To HQ.Length Step 3
+                            If MMM = Mid(HQ, I, 2) Then MM = MM + 1
                         Next
                         If MM > 0 Then
                             SrArr_G(M + 1) = "√"

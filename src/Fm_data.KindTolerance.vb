@@ -33,7 +33,7 @@ Partial Public Class Fm_data
         C_dz() As Integer
         For i = 0 To ColA.Length - 1
             ColA(i) = New DataGridViewTextBoxColumn
-            Dgw_v.Columns.Add(CType(ColA(i), DataGridViewColumn))
+            Dgw_v.Columns.Add(ColA(i))
         Next
         Dgw_v.Columns(0).Width() = 60
         Dgw_v.Columns(1).Width() = 120

@@ -11,7 +11,7 @@ Partial Public Class Fm_data
         '杀的是有0数的余数比,余数规律是163成绩最好
         '2010-08-16
         '================================================================================+=============
-        Dim I, n, N2, ii, kai, dqb, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
+        Dim I, n, N2, ii, kai, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
         Dim s0, s2, Str_wq, Bzs, Bzs_w, Shld_Jhm As String
         Dim yz_z_q As Integer
 
@@ -149,8 +149,7 @@ Partial Public Class Fm_data
 
                 '--------开奖号码余数比---------------------------
                 Dim jhys(2) As Integer
-                dqb = s2.Length
-                For ii = 1 To dqb Step 3
+                For ii = 1 To s2.Length Step 3
                     ' Draws are two-digit numbers spaced three characters apart. "03 07 12 20 25
                     ' 33" gives remainder counts 3, 2, 1, so Strq is "321".
                     yggg = (Val(Mid(s2, ii, 2)) Mod 3)
@@ -171,8 +170,7 @@ Partial Public Class Fm_data
                     Strq = Strq & jhys(ii).ToString
                 Next
 
-                dqb = s2.Length
-                For ii = 1 To dqb Step 3
+                For ii = 1 To s2.Length Step 3
                     ' Zones are 1–11, 12–22 and 23 and above, so qjb reads like "2-3-1".
                     If Val(Mid(s2, ii, 2)) < 12 Then
                         ygh1 = ygh1 + 1
