@@ -253,7 +253,7 @@ Partial Public Class Fm_data
                 '             最后的检查
                 tzb = 0
                 ygh = 0
-                ' ygh is reused here. It held the odd count, which the check at 230 has already
+                ' ygh is reused here. It held the odd count, which the jhu(5) check has already
                 ' used, so that check must stay above this line.
                 ygh = KFun.F_TSameSSQ(s2, jhu(8))
                 jhu(9) = ygh
