@@ -100,10 +100,10 @@ Partial Public Class Fm_data
     Private Function F_DefaultQuJian(ByVal strw0 As String)
         Dim intI, intQS As Integer
         Dim n As Integer
-        Dim bools1, bools2 As String
+        Dim bools1 As String
         intI = 0 : n = 0
         intQS = 0
-        bools1 = "" : bools2 = ""
+        bools1 = ""
         bools1 = KFun.F_Interval_ssq(strw0) '生成特性值
         ' Scans only odd positions of the feature string.
         For n = 1 To bools1.Length Step 2

@@ -132,7 +132,6 @@ Partial Public Class Fm_data
 
         Dim hit_s(4), hit_c(4), h_hit(4), hc_hit(4), kapz(4) As Integer
         Dim zhdf_n(6) As Integer
-        Dim yyhot_n(3) As Integer
         ' The loop runs to yz_z_q inclusive, so the row after the last draw shows predictions with
         ' "?" checks.
         For I = 0 To yz_z_q

@@ -115,7 +115,6 @@ Partial Public Class Fm_data
         Bar.Visible = True
         ' The bar steps once per 100 rows, so 250 rows gives a maximum of 3 and never overflows.
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
-        Dim Bq As String
         Dim N1a, N2a, N3a As Integer
         Dim Ju5(4) As Integer
         Dim Ju6(4) As Integer
@@ -148,7 +147,6 @@ Partial Public Class Fm_data
 
                 ' Red balls are six two-digit numbers with single spaces, such as "01 02 03 04 05
                 ' 06". Characters 1-2 are the first ball and characters 16-17 are the sixth ball.
-                Bq = Mid(Wq2, 1, 2) + " " + Mid(Wq2, 16, 2)   '取前区
 
                 ' Even slots hold predictions and odd slots hold their checks. The array is
                 ' rebuilt each row so no values carry over from the previous row.
