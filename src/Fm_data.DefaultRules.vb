@@ -100,14 +100,14 @@ Partial Public Class Fm_data
     Private Function F_DefaultQuJian(ByVal strw0 As String)
         Dim intI, intQS As Integer
         Dim n As Integer
-        Dim bools1 As String
+        Dim tx_str As String
         intI = 0 : n = 0
         intQS = 0
-        bools1 = ""
-        bools1 = KFun.F_Interval_ssq(strw0) '生成特性值
+        tx_str = ""
+        tx_str = KFun.F_Interval_ssq(strw0) '生成特性值
         ' Scans only odd positions of the feature string.
-        For n = 1 To bools1.Length Step 2
-            If Mid(bools1, n, 1) = "2" Then ' "卸妆码"的特性标记是2
+        For n = 1 To tx_str.Length Step 2
+            If Mid(tx_str, n, 1) = "2" Then ' "卸妆码"的特性标记是2
                 intI = 1
                 Exit For
             End If

@@ -133,7 +133,7 @@ Partial Public Class Fm_data
                 '当前期数据
                 w1 = Dgw_d.Rows(i).Cells(0).Value.ToString
                 m1 = Dgw_d.Rows(i).Cells(1).Value.ToString
-                Dim ok As Integer = 0
+                Dim odd_n As Integer = 0
                 Dim scw1 As Integer = 0, scw2 As Integer = 0, scw3 As Integer = 0
 
                 Dim A_3t(2) As Integer
@@ -141,7 +141,7 @@ Partial Public Class Fm_data
                 For x = 2 To m1.Length Step 3
                     scw1 = scw1 + Val(Mid(m1, x, 1))
                     If Val(Mid(m1, x, 1)) Mod 2 = 1 Then
-                        ok = ok + 1
+                        odd_n = odd_n + 1
                     End If
                 Next
                 'A_3t'3除余数
@@ -329,7 +329,7 @@ Partial Public Class Fm_data
                 End If
 
                 q = 0
-                If ok.ToString = Mid(hm(12), 1, 1) Then
+                If odd_n.ToString = Mid(hm(12), 1, 1) Then
                     q = 1
                 End If
                 If q > 0 Then
