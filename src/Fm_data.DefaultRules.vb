@@ -100,14 +100,14 @@ Partial Public Class Fm_data
     Private Function F_DefaultQuJian(ByVal strw0 As String)
         Dim intI, intQS As Integer
         Dim n As Integer
-        Dim bools1, bools2 As String
+        Dim tx_str As String
         intI = 0 : n = 0
         intQS = 0
-        bools1 = "" : bools2 = ""
-        bools1 = KFun.F_Interval_ssq(strw0) '生成特性值
+        tx_str = ""
+        tx_str = KFun.F_Interval_ssq(strw0) '生成特性值
         ' Scans only odd positions of the feature string.
-        For n = 1 To bools1.Length Step 2
-            If Mid(bools1, n, 1) = "2" Then ' "卸妆码"的特性标记是2
+        For n = 1 To tx_str.Length Step 2
+            If Mid(tx_str, n, 1) = "2" Then ' "卸妆码"的特性标记是2
                 intI = 1
                 Exit For
             End If
@@ -119,14 +119,14 @@ Partial Public Class Fm_data
         F_DefaultQuJian = intQS
     End Function
     Private Function F_DefaultHangLie(ByVal strw0 As String, ByVal strw1 As String)
-        Dim n, m As Integer
+        Dim m As Integer
         Dim z_drgs, intQS As Integer
-        Dim strs1, strsc1, Str1, Str2, strss1, strss2 As String
+        Dim Str1, Str2 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
-        n = 0 : intQS = 0
+        intQS = 0
         m = 0
-        Str1 = "" : Str2 = "" : strss1 = ""
+        Str1 = "" : Str2 = ""
         z_drgs = 0 : Str9 = ""
         Dim xcList As New Collection
         ' Pass 1 merges every row with every column. Indexing starts at 1, so element 0 of each
@@ -256,14 +256,14 @@ Partial Public Class Fm_data
         F_DefaultHangLie = intQS
     End Function
     Private Function F_DefaultLuoX(ByVal strw0 As String, ByVal strw1 As String)
-        Dim n, m As Integer
+        Dim m As Integer
         Dim z_drgs, intQS As Integer
-        Dim strs1, strsc1, Str1, Str2, strss1, strss2 As String
+        Dim Str1, Str2 As String
         Dim Str9 As String
         Dim bools1() As Integer, w As Object
-        n = 0 : intQS = 0
+        intQS = 0
         m = 0
-        Str1 = "" : Str2 = "" : strss1 = ""
+        Str1 = "" : Str2 = ""
         z_drgs = 0 : Str9 = ""
         m = 0
         Dim xcList As New Collection
@@ -391,10 +391,10 @@ Partial Public Class Fm_data
         z_drgs = 0 : intQS = 0 : z_drgs2 = 0
         Dim strC() As String = {"投注合", "大码合", "小码合", "奇码合", "偶码合", "质码合", "合码合", "大尾合", "小尾合", "奇尾合", "偶尾合", "合尾合", "质尾合", "跨度合", "间距合", "尾位积合"}
         For w = 0 To strC.Length - 1
-            w1(w) = Fm_main.F_spec_allhe(CStr(strw1), CStr(strC(w)))
+            w1(w) = Fm_main.F_spec_allhe(strw1, strC(w))
         Next
         For w = 0 To strC.Length - 1
-            w0(w) = Fm_main.F_spec_allhe(CStr(strw0), CStr(strC(w)))
+            w0(w) = Fm_main.F_spec_allhe(strw0, strC(w))
         Next
         For w = 0 To w0.Length - 1
             If w0(w) = w1(w) Then
@@ -416,7 +416,7 @@ Partial Public Class Fm_data
     ''' separated by spaces.
     ''' </summary>
     Function F_JH_killb(ByVal lstb As String)
-        Dim z_drgs, n As Integer
+        Dim z_drgs As Integer
         Dim strF1, str_drgs, str_cnt As String
         strF1 = ""
         z_drgs = 0
@@ -454,7 +454,7 @@ Partial Public Class Fm_data
         Return Trim(str_drgs)
     End Function
     Public Function F_JH_k3blue(ByVal strf As String, ByVal lstb As String)
-        Dim b_tmp, z, w As Integer
+        Dim z, w As Integer
         Dim cntnum As Integer = 0
         ' The three groups together hold 01 to 16 exactly once.
         Dim strT(2) As String
@@ -507,7 +507,7 @@ Partial Public Class Fm_data
         str1 = Mid(strT(2), ((intb(2) - 1) * 2 + intb(2)), 2)
         str2 = str2 & str1 & " "
         str2 = Trim(str2)
-        str2 = KFun.F_Sort_blue(CStr(str2), "", 3, cntnum)
+        str2 = KFun.F_Sort_blue(str2, "", 3, cntnum)
         F_JH_k3blue = Trim(str2)
     End Function
 End Class

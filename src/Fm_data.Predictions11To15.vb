@@ -2,8 +2,6 @@ Option Compare Text
 Option Strict Off
 Option Explicit On
 
-Imports System.ComponentModel
-
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
@@ -13,7 +11,7 @@ Partial Public Class Fm_data
         '杀的是有0数的余数比,余数规律是163成绩最好
         '2010-08-16
         '================================================================================+=============
-        Dim I, n, N2, ii, kai, dqb, jrb, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
+        Dim I, n, N2, ii, kai, qhb, jds, zb, tzb, ygh, ygh1, ygh2, ygh3, yggg As Integer
         Dim s0, s2, Str_wq, Bzs, Bzs_w, Shld_Jhm As String
         Dim yz_z_q As Integer
 
@@ -24,7 +22,6 @@ Partial Public Class Fm_data
         n = 0
         kai = 0
         zb = 0
-        jrb = 0
         tzb = 0
         jds = 0
         qhb = 0
@@ -135,7 +132,6 @@ Partial Public Class Fm_data
 
         Dim hit_s(4), hit_c(4), h_hit(4), hc_hit(4), kapz(4) As Integer
         Dim zhdf_n(6) As Integer
-        Dim yyhot_n(3) As Integer
         ' The loop runs to yz_z_q inclusive, so the row after the last draw shows predictions with
         ' "?" checks.
         For I = 0 To yz_z_q
@@ -147,15 +143,12 @@ Partial Public Class Fm_data
             ' kai counts every row from the top, so only the last n draws and the rows after them
             ' are shown. For example, N2 = 1000 and n = 50 starts at kai 951.
             If kai > (N2 - n) Then
-                If Dgw_d.Rows(I).Cells(1).Value.ToString <> "" Then jrb = jrb + 1
-
                 s0 = Dgw_d.Rows(I).Cells(0).Value.ToString '期数
                 s2 = Dgw_d.Rows(I).Cells(1).Value.ToString
 
                 '--------开奖号码余数比---------------------------
                 Dim jhys(2) As Integer
-                dqb = s2.Length
-                For ii = 1 To dqb Step 3
+                For ii = 1 To s2.Length Step 3
                     ' Draws are two-digit numbers spaced three characters apart. "03 07 12 20 25
                     ' 33" gives remainder counts 3, 2, 1, so Strq is "321".
                     yggg = (Val(Mid(s2, ii, 2)) Mod 3)
@@ -176,8 +169,7 @@ Partial Public Class Fm_data
                     Strq = Strq & jhys(ii).ToString
                 Next
 
-                dqb = s2.Length
-                For ii = 1 To dqb Step 3
+                For ii = 1 To s2.Length Step 3
                     ' Zones are 1–11, 12–22 and 23 and above, so qjb reads like "2-3-1".
                     If Val(Mid(s2, ii, 2)) < 12 Then
                         ygh1 = ygh1 + 1
@@ -260,7 +252,7 @@ Partial Public Class Fm_data
                 '             最后的检查
                 tzb = 0
                 ygh = 0
-                ' ygh is reused here. It held the odd count, which the check at 230 has already
+                ' ygh is reused here. It held the odd count, which the jhu(5) check has already
                 ' used, so that check must stay above this line.
                 ygh = KFun.F_TSameSSQ(s2, jhu(8))
                 jhu(9) = ygh

@@ -1,7 +1,4 @@
 Option Compare Text
-Imports System.Data.OleDb
-Imports Microsoft.VisualBasic
-Imports System.math
 Partial Public Class Fm_data
     Inherits System.Windows.Forms.Form
 
@@ -13,15 +10,13 @@ Partial Public Class Fm_data
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
 
-        Dim Ai, Bi, Zr, Wr, Wr1, N1, n2, n3, N4, N5, N6, N7, N8 As Integer
+        Dim Ai, Bi, Zr, Wr, N1, n2, n3, N4, N7, N8 As Integer
         Zr = 0 '最后一行号
         Wr = 0 '遍历数据中实开的行数
         N1 = 0 'i
         N2 = 0
         N3 = 0
         N4 = 0
-        N5 = 0
-        N6 = 0
         N7 = 0
 
 
@@ -40,7 +35,6 @@ Partial Public Class Fm_data
         ' The grid has 12 columns: the period, the red balls, then five pairs of prediction and
         ' check columns.
         Dim Aa3(11) As DataGridViewTextBoxColumn
-        Dim Bt As String
 
         For N1 = 0 To Aa3.Length - 1
             Aa3(N1) = New DataGridViewTextBoxColumn()
@@ -58,7 +52,7 @@ Partial Public Class Fm_data
         Dgw_v.Columns(0).HeaderText = "期号"
         Dgw_v.Columns(1).HeaderText = "红球开奖"
 
-        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2, Wo3, Ytt(9) As String, Xtt2 As String = ""
+        Dim Xtt(4) As String, Ztt As String = "", Wq1, Wq2, Wo1, Wo2 As String, Xtt2 As String = ""
         '标题行   	 
         Xtt(0) = "通杀码"
         Xtt(1) = "杀首码"
@@ -121,14 +115,12 @@ Partial Public Class Fm_data
         Bar.Visible = True
         ' The bar steps once per 100 rows, so 250 rows gives a maximum of 3 and never overflows.
         Bar.Maximum = Int(Dgw_d.RowCount / 100) + 1
-        Dim Fg, jh, Bt2, Bq, N0 As String
         Dim N1a, N2a, N3a As Integer
         Dim Ju5(4) As Integer
         Dim Ju6(4) As Integer
         Dim Ju7(4) As Integer
         Dim Ju8(4) As Integer
         Dim Ju9(4) As Integer
-        Dim Iu = 0
         Dim Ju10(3) As Integer
         Dim YuCe() As String
 
@@ -142,9 +134,6 @@ Partial Public Class Fm_data
             ' Only the last N2h drawn rows are processed. For example, N2Q = 100 and N2h = 50
             ' starts at Wr = 51.
             If Wr > N2Q - N2h Then '小于50行
-                If Dgw_d.Rows(N1).Cells(1).Value.ToString <> Nothing Then
-                    Wr1 = Wr1 + 1
-                End If
                 Wq1 = Dgw_d.Rows(N1).Cells(0).Value.ToString
                 Wq2 = Dgw_d.Rows(N1).Cells(1).Value.ToString
                 If N1 > 0 Then
@@ -158,7 +147,6 @@ Partial Public Class Fm_data
 
                 ' Red balls are six two-digit numbers with single spaces, such as "01 02 03 04 05
                 ' 06". Characters 1-2 are the first ball and characters 16-17 are the sixth ball.
-                Bq = Mid(Wq2, 1, 2) + " " + Mid(Wq2, 16, 2)   '取前区
 
                 ' Even slots hold predictions and odd slots hold their checks. The array is
                 ' rebuilt each row so no values carry over from the previous row.
