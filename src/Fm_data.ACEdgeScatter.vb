@@ -305,7 +305,6 @@ Partial Public Class Fm_data
         Me.Dgw_v.Rows.Add(New Object() {"", "历史最大遗漏"})
         S_setDgwData(Me.Dgw_v, 3, 0, Color.Khaki, Color.Black, tend_x0)
         If Me.Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(0)
-        If Me.Dgw_v.RowCount > 0 Then Me.Dgw_v.CurrentCell = Me.Dgw_v.Rows(Me.Dgw_v.RowCount - 1).Cells(0)
     End Sub
     ''' <summary>
     ''' Same for scatter, except columns 3 to 30 show values 1 to 28 (header i - 2). tend_i(0) is

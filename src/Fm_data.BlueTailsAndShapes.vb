@@ -32,7 +32,6 @@ Partial Public Class Fm_data
             .Columns(0).Width = 60
             .Columns(1).Width = 120
             .Columns(2).Width = 50
-            .Columns(2).Width = 50
             '标题列分隔条栏
             .Columns(0).DividerWidth = 1
             .Columns(2).DividerWidth = 1
