@@ -174,18 +174,18 @@ Partial Public Class Fm_data
         For icol = 0 To 6
             ' Each line gives the count and rounded share of draws. For example, 30 of 120 draws
             ' with two numbers in the group gives "2:  30  25%".
-            pm((0)) = pm((0)) + icol.ToString + ":" + genzu(icol).ToString.PadLeft(4) + " " + Format(genzu(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
-            pm((1)) = pm((1)) + icol.ToString + ":" + genzu2(icol).ToString.PadLeft(4) + " " + Format(genzu2(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
-            pm((2)) = pm((2)) + icol.ToString + ":" + genzu3(icol).ToString.PadLeft(4) + " " + Format(genzu3(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
-            pm((3)) = pm((3)) + icol.ToString + ":" + genzu4(icol).ToString.PadLeft(4) + " " + Format(genzu4(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
-            pm((4)) = pm((4)) + icol.ToString + ":" + cfcs(icol).ToString.PadLeft(4) + " " + Format(cfcs(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(0) = pm(0) + icol.ToString + ":" + genzu(icol).ToString.PadLeft(4) + " " + Format(genzu(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(1) = pm(1) + icol.ToString + ":" + genzu2(icol).ToString.PadLeft(4) + " " + Format(genzu2(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(2) = pm(2) + icol.ToString + ":" + genzu3(icol).ToString.PadLeft(4) + " " + Format(genzu3(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(3) = pm(3) + icol.ToString + ":" + genzu4(icol).ToString.PadLeft(4) + " " + Format(genzu4(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(4) = pm(4) + icol.ToString + ":" + cfcs(icol).ToString.PadLeft(4) + " " + Format(cfcs(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
 
         Next
 
         '空号个数
         For icol = 0 To 4
             ' Empty groups only take counts 0-4, matching tjzq.
-            pm((5)) = pm((5)) + icol.ToString + ":" + tjzq(icol).ToString.PadLeft(4) + " " + Format(tjzq(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
+            pm(5) = pm(5) + icol.ToString + ":" + tjzq(icol).ToString.PadLeft(4) + " " + Format(tjzq(icol) / j * 100, "0").PadLeft(3) + "%" + vbCrLf
         Next
         Dgw_v.Rows.Add("", "统计", pm(0), pm(1), pm(2), pm(3), pm(4), pm(5))
         For icol = 0 To Dgw_v.ColumnCount - 1
