@@ -5,7 +5,7 @@ Partial Public Class Fm_data
     Dim KJHSDAKW As Integer
 
 
-    '11a10 通杀，杀首尾
+    '6a10 通杀，杀首尾
     Private Sub S_YC_N6a10()
         Dgw_v.RowCount = 0
         Dgw_v.ColumnCount = 0
