@@ -100,7 +100,6 @@ Partial Public Class Fm_data
                 SS2 = Dgw_d.Rows(I).Cells(1).Value   '中奖号码
 
                 SS3 = Dgw_d.Rows(I).Cells(2).Value   '蓝球
-                ReDim WXL(0)
                 ' WXL(0) indexes the five-slot arrays SY, SYZD and ZS, so it must be 0 to 4.
                 WXL = KFun.F_WX(SS3, 7, 0)
                 SSM = KFun.F_WX(SS3, 7, 1)
@@ -483,7 +482,6 @@ Partial Public Class Fm_data
             SV = SV + Val(Mid(SS, I, 1))
         Next
         SV = SV Mod 10
-        SS = ""
         ' SV + 1 gives "01" to "10" as the value handed on.
         SS = (SV + 1).ToString("00")
         SS = KFun.F_Ssq_ksou(SS, skill, 1, S1)
@@ -535,7 +533,6 @@ Partial Public Class Fm_data
             SV = SV + Val(Mid(SS, I, 1))
         Next
         SV = SV Mod 10
-        SS = ""
         SS = SA(SV)
 
         SS = KFun.F_Ssq_kend(SS, skill, 1, S1)

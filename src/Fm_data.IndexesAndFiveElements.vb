@@ -248,7 +248,7 @@ Partial Public Class Fm_data
                 h = h + 1
                 qihao = Dgw_d.Rows(i).Cells(0).Value
                 kjhm = Dgw_d.Rows(i).Cells(1).Value
-                ReDim M_wx(5) : M_wx = KFun.F_WX(kjhm, 6, 0)
+                M_wx = KFun.F_WX(kjhm, 6, 0)
                 MM = KFun.F_WX(kjhm, 6, 1)
                 ' Each group's longest gap is taken before the reset, as in S_zs_ToHeart.
                 If q_j(M_wx(0)) >= M_j(M_wx(0)) Then M_j(M_wx(0)) = q_j(M_wx(0))
