@@ -103,7 +103,6 @@ Partial Public Class Fm_data
         Dim tx_str As String
         intI = 0 : n = 0
         intQS = 0
-        tx_str = ""
         tx_str = KFun.F_Interval_ssq(strw0) '生成特性值
         ' Scans only odd positions of the feature string.
         For n = 1 To tx_str.Length Step 2

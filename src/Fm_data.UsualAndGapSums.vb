@@ -128,8 +128,6 @@ Partial Public Class Fm_data
                 W_m = R_wz(i + 1) - R_wz(i)
                 If W_m = 1 Then
                     W_h = W_h + 1
-                Else
-                    W_m = 0
                 End If
             Next
             Suoyin(13) = W_h
